@@ -281,7 +281,7 @@ Module UsbServer
 
             strError = "Exception: " & e.Message & vbCrLf & _
                        "Module: " & moduleName & vbCrLf & _
-                       "Method: " & e.TargetSite.Name
+                       "Method: " & e.TargetSite?.Name
 
             strMessage = "Unexpected Exception"
 

@@ -290,9 +290,9 @@ Module selnevexFunctions
             ' The flag is rewritten on every successful read, so it never carries over from a
             ' previously connected remote.
             If RemoteDetails.model_id(0) = 4 And RemoteDetails.model_id(1) = &H8C Then ' 4, 140
-                BagBoyRemote = True
+                TorvaTroRemote = True
             Else
-                BagBoyRemote = False
+                TorvaTroRemote = False
             End If
 
             Return True
