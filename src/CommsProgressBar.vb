@@ -31,14 +31,14 @@ Public Class CommsProgressBar
         If My.Application.CommandLineArgs.Count > 0 Then
             If InStr(My.Application.CommandLineArgs.Item(0), "daldevan:") > 0 Then
                 If InStr(My.Application.CommandLineArgs.Item(0), "=") > 0 Then
-                    ' The prefix "daldevan:" is 12 characters, so text from position 13 on is
-                    ' the command. For "daldevan:courseid=123", "=" is at 21, giving ssCommand
-                    ' = Mid(s, 13, 8) = "courseid" and cmdID = Mid(s, 22, 3) = "123". The offset
+                    ' The prefix "daldevan:" is 9 characters, so text from position 10 on is
+                    ' the command. For "daldevan:courseid=123", "=" is at 18, giving ssCommand
+                    ' = Mid(s, 10, 8) = "courseid" and cmdID = Mid(s, 19, 3) = "123". The offset
                     ' assumes the prefix starts the argument.
-                    ssCommand = Mid(My.Application.CommandLineArgs.Item(0), 13, InStr(My.Application.CommandLineArgs.Item(0), "=") - 13)
+                    ssCommand = Mid(My.Application.CommandLineArgs.Item(0), 10, InStr(My.Application.CommandLineArgs.Item(0), "=") - 10)
                     cmdID = Mid(My.Application.CommandLineArgs.Item(0), InStr(My.Application.CommandLineArgs.Item(0), "=") + 1, Len(My.Application.CommandLineArgs.Item(0)) - InStr(My.Application.CommandLineArgs.Item(0), "="))
                 Else
-                    ssCommand = Mid(My.Application.CommandLineArgs.Item(0), 13)
+                    ssCommand = Mid(My.Application.CommandLineArgs.Item(0), 10)
                 End If
             Else
                 ssCommand = ""
