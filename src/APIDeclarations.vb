@@ -84,14 +84,14 @@ Module APIDeclarations
        ByRef RequiredSize As Integer) As Boolean
 
     Public Declare Function SetupCopyOEMInf Lib "setupapi.dll" _
-         (ByVal SourceInfFileName As String, _
-          ByVal OEMSourceMediaLocation As String, _
+         (<MarshalAs(UnmanagedType.LPStr)> ByVal SourceInfFileName As String, _
+          <MarshalAs(UnmanagedType.LPStr)> ByVal OEMSourceMediaLocation As String, _
           ByVal OEMSourceMediaType As Long, _
           ByVal CopyStyle As Long, _
-          ByVal DestinationInfFileName As String, _
+          <MarshalAs(UnmanagedType.LPStr)> ByVal DestinationInfFileName As String, _
           ByVal DestinationInfFileNameSize As Long, _
           ByRef RequiredSize As Long, _
-          ByVal DestinationInfFileNameComponent As String) As Boolean
+          <MarshalAs(UnmanagedType.LPStr)> ByVal DestinationInfFileNameComponent As String) As Boolean
 
     <DllImport("user32.dll")> _
     Public Function UnregisterDeviceNotification _
