@@ -125,10 +125,9 @@ Public Class CourseDownloads
                     ' {0,0,1,0} does not. CourseUploadPictureBox_Click uses the same test, so keep
                     ' both in step.
                     If (ssCourseList(slotId).web_id(0) = 255 Or ssCourseList(slotId).web_id(0) = 0) And ssCourseList(slotId).web_id(1) = 0 And ssCourseList(slotId).web_id(2) = 0 And ssCourseList(slotId).web_id(3) <= 99 Then ' check if self mapped course
-                        Using Font As New Font(SelnevexGridView.DefaultCellStyle.Font.FontFamily, 8, FontStyle.Bold)
-                            SelnevexGridView.Rows(RowCount).Cells("SelnevexCourseName").Style.Font = Font
-                            courseCount += 1
-                        End Using
+                        ' The cell keeps the font for painting, so it is not disposed here.
+                        SelnevexGridView.Rows(RowCount).Cells("SelnevexCourseName").Style.Font = New Font(SelnevexGridView.DefaultCellStyle.Font.FontFamily, 8, FontStyle.Bold)
+                        courseCount += 1
                     End If
                 End If
             End If

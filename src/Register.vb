@@ -51,7 +51,7 @@ Module Register
             Try
                 ' Opening a URL starts the default browser. Failures are logged here and not
                 ' rethrown.
-                Process.Start(SSServerlUrl)
+                OpenBrowser(SSServerlUrl)
             Catch ex As Exception
                 UsbServer.HandleException("Function RegisterDaldevan", ex)
             End Try
@@ -75,8 +75,8 @@ Module Register
         End If
 
         SSServerlUrl = SSServerlUrl & "renew.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
-        ' Unlike registration, exceptions from Process.Start reach the caller.
-        Process.Start(SSServerlUrl)
+        ' Unlike registration, exceptions from OpenBrowser reach the caller.
+        OpenBrowser(SSServerlUrl)
     End Function
 
     Public Function UpgradeSubscription() As Boolean
@@ -90,7 +90,7 @@ Module Register
         End If
 
         SSServerlUrl = SSServerlUrl & "upgrade.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
-        Process.Start(SSServerlUrl)
+        OpenBrowser(SSServerlUrl)
     End Function
 
     Public Function UpgradeLicense() As Boolean
@@ -106,7 +106,17 @@ Module Register
         ' The licence page takes the model as two parts joined by a dot, e.g. 3 and 1 give "3.1".
         ' These come from selnevexDetails, not ssUserDetails.
         SSServerlUrl = SSServerlUrl & "license.php?modelid=" & SelnevexDeclarations.selnevexDetails.model_id(0) & "." & SelnevexDeclarations.selnevexDetails.model_id(1) & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
-        Process.Start(SSServerlUrl)
+        OpenBrowser(SSServerlUrl)
     End Function
+
+    ' Opens a page in the default browser. Mono's shell execute never starts xdg-open, so on
+    ' Linux the browser is started by name.
+    Public Sub OpenBrowser(ByVal url As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", url)
+        Else
+            Process.Start(url)
+        End If
+    End Sub
 
 End Module

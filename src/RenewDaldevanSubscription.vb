@@ -4,7 +4,7 @@ Public Class RenewDaldevanSubscription
 
     Private Sub btnOrderDaldevanSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOrderDaldevanSubscription.Click
         Dim ssURL As String = "http://shop.example/store/"
-        Process.Start(ssURL)
+        OpenBrowser(ssURL)
     End Sub
 
     Private Sub btnValidateSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnValidateSubscription.Click

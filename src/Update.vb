@@ -92,7 +92,7 @@ Public Class Update
         Dim url As String
         url = firmwareVersions(versionPtr).supporturl
         Try
-            Process.Start(url)
+            OpenBrowser(url)
         Catch
             MsgBox("Invalid support URL." & vbCrLf & url, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Software Update")
         End Try
