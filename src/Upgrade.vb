@@ -68,8 +68,9 @@ Module Upgrade
                     InstallFirmware(selnevexDetails)
                 Case C9001, C9500
                     softwareVersion = C9001
-                    FindVersion(selnevexDetails.hw_id)
-                    InstallSS9000XFirmware(selnevexDetails)
+                    If FindVersion(selnevexDetails.hw_id) = True Then
+                        InstallSS9000XFirmware(selnevexDetails)
+                    End If
                 Case C5000
                     If Remote = True Then
                         softwareVersion = C5000
