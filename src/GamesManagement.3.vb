@@ -329,8 +329,8 @@ Partial Public Class GamesManagement
                     For index = 0 To 17
                         FileStr &= "," & SiArray(index).Text
                     Next
+                    outputFile.WriteLine(FileStr)
                 End If
-                outputFile.WriteLine(FileStr)
                 FileStr = "par"
                 For index = 0 To 17
                     FileStr &= "," & ParArray(index).Text
@@ -476,6 +476,8 @@ Partial Public Class GamesManagement
         Fairway.Text = "0"
         Sand.Text = "0"
         UpDown.Text = "0"
+        Pen.Text = ""
+        Drive.Text = ""
 
         ' Par, Score and Putts start as "" and Val("") is 0, so the first addition starts from
         ' zero.

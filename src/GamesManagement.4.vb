@@ -19,6 +19,8 @@ Partial Public Class GamesManagement
         OutFairway.Text = "0"
         OutSand.Text = "0"
         OutUpDown.Text = "0"
+        OutPen.Text = ""
+        OutDrive.Text = ""
         For Index = 0 To 8
             ' Val reads leading digits and stops at the first other character, so "4a" adds 4 and
             ' "x" adds 0. For example, pars 4,4,3,5,4,4,3,5,4 give 36.
@@ -57,6 +59,8 @@ Partial Public Class GamesManagement
         InFairway.Text = "0"
         InSand.Text = "0"
         InUpDown.Text = "0"
+        InPen.Text = ""
+        InDrive.Text = ""
         ' This range must not overlap 0 to 8, so each hole lands in exactly one half of the card.
         For Index = 9 To 17
             InPar.Text = Val(InPar.Text) + Val(ParArray(Index).Text)
