@@ -1062,7 +1062,7 @@ Module selnevexFunctions
         ' The loop ends on an accepted reply, on the second attempt, or on a disconnect or cancel.
         Do
 
-            Call FileIO.SendReceivePacket(gameScoreCommand, 15, packetRead, bytesRead)
+            Call FileIO.SendReceivePacket(gameScoreCommand, 14, packetRead, bytesRead)
             Call selnevexFunctions.UpdateProgressBar()
 
             If bytesRead = 150 Or bytesRead = 197 Then

@@ -22,7 +22,7 @@ Module Selnevex
                 buf.RemoveAt(0)
                 Continue Do
             End If
-            buf.Clear()                          ' surplus bytes such as GetGame's stray one
+            buf.Clear()                          ' surplus bytes
             Return Handle(q)
         Loop
         If buf.Count > 0 AndAlso idle > 300 Then buf.Clear()
