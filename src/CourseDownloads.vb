@@ -190,11 +190,12 @@ Public Class CourseDownloads
     End Sub
 
     ''' <summary>
-    ''' CheckedChanged fires both when this button is checked and when it is unchecked. Either
-    ''' switch clears the search results, disables download and reloads the device list from the
-    ''' matching folder.
+    ''' CheckedChanged fires both when this button is checked and when it is unchecked. On an
+    ''' SS9000X either switch clears the search results, disables download and reloads the device
+    ''' list from the matching folder.
     ''' </summary>
     Private Sub PlayerMappedRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles PlayerMappedRadioButton.CheckedChanged
+        If Not SS9000X Then Exit Sub ' elsewhere it is only the search's mapping type
         DatabaseGridView.Rows.Clear()
         DownloadCourseToSelnevexPictureBox.Enabled = False
 

@@ -739,10 +739,10 @@ Module MySql
         CommsProgressBar.Text = "Getting new course ID"
         CommsProgressBar.Visible = True
         If GetNewCourseID(CourseID) Then
-            ssCourseData.course_id(0) = CByte(CInt(Val(CourseID)) >> 0 And &HFF)
-            ssCourseData.course_id(1) = CByte(CInt(Val(CourseID)) >> 8 And &HFF)
-            ssCourseData.course_id(2) = CByte(CInt(Val(CourseID)) >> 16 And &HFF)
-            ssCourseData.course_id(3) = CByte(CInt(Val(CourseID)) >> 24 And &HFF)
+            ssCourseData.course_id(3) = CByte(CInt(Val(CourseID)) >> 0 And &HFF)
+            ssCourseData.course_id(2) = CByte(CInt(Val(CourseID)) >> 8 And &HFF)
+            ssCourseData.course_id(1) = CByte(CInt(Val(CourseID)) >> 16 And &HFF)
+            ssCourseData.course_id(0) = CByte(CInt(Val(CourseID)) >> 24 And &HFF)
         Else
             MsgBox("There was a fatal error during course upload" & vbNewLine & "Invalid courseID value", MsgBoxStyle.Critical, "Upload Course to Database")
             CourseSubmit = False
