@@ -146,7 +146,8 @@ Module Ui
                 Dim press As Button = buttons.First(Function(b) b IsNot Nothing)
                 If buttons.Count(Function(b) b IsNot Nothing) > 1 AndAlso Answers.Count > 0 Then
                     Dim wanted As DialogResult = Answers.Dequeue
-                    press = buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = wanted)
+                    ' Mono's message box buttons carry no DialogResult, only their text.
+                    press = buttons.First(Function(b) b IsNot Nothing AndAlso (b.DialogResult = wanted OrElse b.Text.Replace("&", "") = wanted.ToString))
                 End If
                 press.PerformClick()
             ElseIf f.Visible AndAlso OnForm IsNot Nothing AndAlso Not TypeOf f Is CommsProgressBar Then
