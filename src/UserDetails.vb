@@ -33,7 +33,7 @@ Public Class UserDetails
             If Remote Then
                 If TorvaTroRemote Then
                     Me.Text = "TorvaTro Cart Registration"
-                    UserCountryComboBox.SelectedIndex = 184
+                    UserCountryComboBox.SelectedIndex = 182
                     UserRegionComboBox.SelectedIndex = 49
                 Else
                     Me.Text = "GPS Buggy Registration"
@@ -131,6 +131,9 @@ Public Class UserDetails
 
                 Case "register"
                     If SelnevexSubmit(sqlResult) Then
+                        ' The new registration's state and membership (subscription_type, which
+                        ' the course list counts slots by) are read back from the server.
+                        IsRegistered()
                         ' "DateRegistered=" is 15 characters, so +16 starts one character past the
                         ' "=" and takes 10 characters from there. If the marker is absent, InStr
                         ' returns 0 and the read starts at position 16 of the whole reply.
