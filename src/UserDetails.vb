@@ -73,7 +73,7 @@ Public Class UserDetails
     End Sub
 
     Private Sub ActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton.Click
-        Dim sqlResult, field1 As String, regDate As Integer
+        Dim sqlResult, field1 As String, regDate As Integer, submitted As Boolean
         sqlResult = ""
         If CheckUserFields() Then
             ' The progress bar replaces the hidden dialog while the service and the device are
@@ -84,7 +84,8 @@ Public Class UserDetails
             Select Case CommandAction
                 Case "edituser"
                     CommsProgressBar.ProgressBar.Text = "Updating database"
-                    If SelnevexSubmit(sqlResult) Then
+                    submitted = SelnevexSubmit(sqlResult)
+                    If submitted Then
                         ' When Micro is set, nothing is written to the device. On edit, the owner
                         ' fields are not filled either.
                         If Not Micro Then
@@ -130,7 +131,8 @@ Public Class UserDetails
                     End If
 
                 Case "register"
-                    If SelnevexSubmit(sqlResult) Then
+                    submitted = SelnevexSubmit(sqlResult)
+                    If submitted Then
                         ' The new registration's state and membership (subscription_type, which
                         ' the course list counts slots by) are read back from the server.
                         IsRegistered()
@@ -166,9 +168,9 @@ Public Class UserDetails
                     End If
 
             End Select
-            ' This is reached whenever the fields pass, whatever the submit or device write
-            ' returned. Those failures are reported only through the message boxes above.
-            DialogResult = DialogResult.OK
+            ' OK only when the service took the details; a failed device write is reported only
+            ' through the message boxes above. Otherwise Close leaves DialogResult Cancel.
+            If submitted Then DialogResult = DialogResult.OK
             Me.Close()
         End If
     End Sub
