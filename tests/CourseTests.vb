@@ -116,7 +116,7 @@ Public Class CourseTests
                    Assert.Equal({0, 0, 3, &HEE}, ssCourseData.course_id.Select(Function(b) CInt(b)))
                    Assert.Equal(2, ssCourseData.info_version(1))
                    Assert.Equal({15, 5, 9, 1, 13, 11, 3, 17, 7, 10, 14, 12, 18, 2, 6, 16, 4, 8}, ssCourseData.stroke_index.Take(18).Select(Function(b) CInt(b)))
-                   Assert.Contains("<courseID>1006</courseID>", LogLine("vendorserver: selnevex_ack_download.php", 2))
+                   Assert.Contains("SSID=122578490065", LogLine("vendorserver: selnevex_ack_download.php", 2))
                    Assert.NotEqual("", LogLine("1/02 pk 11/11 (110 bytes)", 2))
                End Sub)
     End Sub

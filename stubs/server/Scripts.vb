@@ -166,7 +166,6 @@ Module Scripts
         If Not Courses.TryGetValue(CInt(Val(V(f, "CourseID"))), c) Then Return ErrorXml("Course " & V(f, "CourseID") & " is not in the course database", "201")
         Dim micro = V(f, "Micro") = "True"
         If micro AndAlso Fld(c, "MicroData") = "" Then Return ErrorXml("Course " & c("CourseID") & " has no daldevan Micro data", "202")
-        LastCourse(V(f, "SSID")) = c("CourseID")
         Dim b = ""
         For Each k In {"Name", "Address", "City", "Phone", "CoursePro", "MappedVersion", "DateCourseModified", "ParHoleMale", "ParHoleFemale", "stroke_index", "male_stroke_index", "female_stroke_index"}
             b &= El(k, Fld(c, k))
@@ -207,10 +206,9 @@ Module Scripts
         Return XmlReply("courselist", El("course_list", CourseLists(V(f, "list_id"))))
     End Function
 
-    ' The program sends no courseID after course.php and Sm downloads: the course last served counts.
+    ' Keeps each acknowledgement as sent: the program sends no courseID after course.php and Sm downloads.
     Private Function Ack(ByVal f As Dictionary(Of String, String)) As String
         Dim ssid = V(f, "SSID"), id = V(f, "courseID")
-        If id = "" Then id = Fld(LastCourse, ssid)
         Acks.Add(DateText(Date.Today) & " " & ssid & " " & id)
         Return XmlReply("ack", El("SSID", ssid) & El("courseID", id) & El("count", CStr(Acks.Count)))
     End Function
@@ -249,7 +247,6 @@ Module Scripts
         Dim why = Check(V(f, "SSID"))
         If why <> "" Then Return why
         If Not SmData.ContainsKey(V(f, "CourseID")) Then Return ErrorXml("Course " & V(f, "CourseID") & " is not in the course database", "201")
-        LastCourse(V(f, "SSID")) = V(f, "CourseID")
         Return XmlReply("smcourse", El("course_data", SmData(V(f, "CourseID"))))
     End Function
 

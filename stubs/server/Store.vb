@@ -21,7 +21,6 @@ Module Store
     Public Registrations As New Dictionary(Of String, Dictionary(Of String, String))   ' by SSID
     Public Orders As New Dictionary(Of String, Dictionary(Of String, String))          ' paid orders
     Public Reserved As New Dictionary(Of Integer, String)           ' course id from course_new -> SSID
-    Public LastCourse As New Dictionary(Of String, String)          ' SSID -> course last served
     Public Acks As New List(Of String)
     Public FtpDir As String
     Public FtpUser As String = "anonymous"
