@@ -179,6 +179,7 @@ Module MicroFunctions
 
         ReDim SelnevexDeclarations.ssUserDetails.sw_version(3)
         ReDim SelnevexDeclarations.ssUserDetails.hw_version(3)
+        ReDim SelnevexDeclarations.ssUserDetails.reg_date(1)
 
         ReDim SelnevexDeclarations.selnevexDetails.sw_version(3)
         ReDim SelnevexDeclarations.selnevexDetails.hw_version(3)

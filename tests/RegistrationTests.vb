@@ -75,6 +75,32 @@ Public Class RegistrationTests
                End Sub)
     End Sub
 
+    ' The Micro has no owner record: its registration is stored on the server only.
+    <Fact>
+    Public Sub RegistrationOfAMicroStoresItOnTheServer()
+        StartUnit("micro")
+        StartServer()
+        Ui.Run(Sub()
+                   Assert.True(FindSSDevice())
+                   ConnectMicro()
+                   Assert.True(GetMicroDetails())
+                   SS_Connected = True
+                   DeviceName = "daldevan Micro"
+                   Assert.False(IsRegistered())
+                   Ui.OnForm = Sub(f)
+                                   Dim u As UserDetails = TryCast(f, UserDetails)
+                                   If u IsNot Nothing AndAlso u.UserFirstName.Text = "" Then
+                                       Fill(u, "jane@mail.example")
+                                       Click(u.ActionButton)
+                                   End If
+                               End Sub
+                   ' Manage Games stays off for a Micro, so Desktop does not count as unlocked.
+                   RunDesktop(Function(d) d.btnRegistration)
+                   Assert.True(IsRegistered())
+                   Assert.Equal("Jane", mRegistrationDetails.user_first_name)
+               End Sub)
+    End Sub
+
     ' CheckUserFields: an empty required field is named and nothing is sent; a submit the server
     ' refuses (no PIN) leaves Desktop locked.
     <Fact>
