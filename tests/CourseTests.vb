@@ -4,22 +4,6 @@ Imports System.Reflection
 
 Public Class CourseTests
 
-    ' What CommsProgressBar_Load does before a job: connect, name the unit, check registration.
-    Private Sub Connect()
-        Assert.True(FindSSDevice())
-        SS_Connected = True
-        If Micro Then
-            ConnectMicro()
-            DeviceName = "daldevan Micro"
-            Assert.True(GetMicroDetails())
-        Else
-            DeviceName = "daldevan"
-            Assert.True(GetSelnevexDetails())
-            StrokeIndexSupport = CInt(ssUserDetails.model_id) > 4 And ssUserDetails.sw_version(3) >= 7
-        End If
-        Assert.True(IsRegistered())
-    End Sub
-
     ' Runs a form's event handler as a click on its control does.
     Private Sub Click(ByVal form As Form, ByVal handler As String)
         form.GetType.GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {form, EventArgs.Empty})
@@ -71,7 +55,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    Dim f As CourseDownloads = Downloads()
                    Search(f, "Australia", "New South Wales")
                    ' Six courses, four to a page: both pages were read.
@@ -99,7 +83,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    Dim f As CourseDownloads = Downloads()
                    f.PlayerMappedRadioButton.Checked = True
                    Assert.Equal(4, f.SelnevexGridView.Rows.Count)
@@ -126,7 +110,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    mRegistrationDetails.subscription_type = "2"
                    Assert.False(LoadCourse("1001"))
                    Assert.StartsWith("daldevan: Your daldevan course list is full." & vbCrLf & "You must delete a course or upgrade", Assert.Single(Ui.Shown))
@@ -138,7 +122,7 @@ Public Class CourseTests
         StartUnit("micro")
         StartServer("tests/data/registered-micro.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    Dim f As CourseDownloads = Downloads()
                    Search(f, "Australia", "Victoria")
                    SelectRows(f.DatabaseGridView, "DatabaseCourseName", "Bayside Heath", "Lakeside")
@@ -158,7 +142,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    Dim f As CourseDownloads = Downloads()
                    SelectRows(f.SelnevexGridView, "CourseSlotID", "0", "4")
                    Ui.Answers.Enqueue(DialogResult.Yes)
@@ -183,7 +167,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    ssCommand = "courseid"
                    Dim f As CourseDownloads = Downloads()
                    Assert.Contains(Ui.Shown, Function(s) s.StartsWith("daldevan User Mapped Courses: There is 1 self mapped course"))
@@ -226,7 +210,7 @@ Public Class CourseTests
         StartUnit("plain")
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
-                   Connect()
+                   Assert.True(Connect())
                    ssCommand = "managecourses"
                    Dim m As CourseManagement = Global.valvinor.My.MyProject.Forms.CourseManagement
                    m.Show()

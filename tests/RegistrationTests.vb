@@ -6,14 +6,6 @@ Public Class RegistrationTests
         Return Global.valvinor.My.MyProject.Forms
     End Function
 
-    ' Connects as the program's start does and checks the registration; Desktop then shows.
-    Private Shared Function Connect() As Boolean
-        Assert.True(FindSSDevice() And GetSelnevexDetails())
-        SS_Connected = True
-        DeviceName = "daldevan"
-        Return IsRegistered()
-    End Function
-
     ' Clicks a button once the timer's turn is over, so a dialog the click opens gets answered.
     Private Shared Sub Click(ByVal b As Button, Optional ByVal after As Action = Nothing)
         b.FindForm.BeginInvoke(Sub()
@@ -49,20 +41,25 @@ Public Class RegistrationTests
         Return unlocked
     End Function
 
+    ' Desktop's Registration, with UserDetails filled in and sent; returns whether Desktop unlocked.
+    Private Shared Function RegisterFromDesktop() As Boolean
+        Ui.OnForm = Sub(f)
+                        Dim u As UserDetails = TryCast(f, UserDetails)
+                        If u IsNot Nothing AndAlso u.UserFirstName.Text = "" Then
+                            Fill(u, "jane@mail.example")
+                            Click(u.ActionButton)
+                        End If
+                    End Sub
+        Return RunDesktop(Function(d) d.btnRegistration)
+    End Function
+
     <Fact>
     Public Sub RegistrationFromDesktopStoresTheOwnerOnTheServerAndInTheUnit()
         StartUnit("plain")
         StartServer()
         Ui.Run(Sub()
                    Assert.False(Connect())
-                   Ui.OnForm = Sub(f)
-                                   Dim u As UserDetails = TryCast(f, UserDetails)
-                                   If u IsNot Nothing AndAlso u.UserFirstName.Text = "" Then
-                                       Fill(u, "jane@mail.example")
-                                       Click(u.ActionButton)
-                                   End If
-                               End Sub
-                   Assert.True(RunDesktop(Function(d) d.btnRegistration))
+                   Assert.True(RegisterFromDesktop())
                    ' The course list counts the slots of the membership just registered (2).
                    Assert.True(GetCourseList())
                    Assert.Equal("KINGSTON_HEATH", BinaryToString(ssCourseList(1).course_name, 0, 30))
@@ -81,21 +78,9 @@ Public Class RegistrationTests
         StartUnit("micro")
         StartServer()
         Ui.Run(Sub()
-                   Assert.True(FindSSDevice())
-                   ConnectMicro()
-                   Assert.True(GetMicroDetails())
-                   SS_Connected = True
-                   DeviceName = "daldevan Micro"
-                   Assert.False(IsRegistered())
-                   Ui.OnForm = Sub(f)
-                                   Dim u As UserDetails = TryCast(f, UserDetails)
-                                   If u IsNot Nothing AndAlso u.UserFirstName.Text = "" Then
-                                       Fill(u, "jane@mail.example")
-                                       Click(u.ActionButton)
-                                   End If
-                               End Sub
+                   Assert.False(Connect())
                    ' Manage Games stays off for a Micro, so Desktop does not count as unlocked.
-                   RunDesktop(Function(d) d.btnRegistration)
+                   RegisterFromDesktop()
                    Assert.True(IsRegistered())
                    Assert.Equal("Jane", mRegistrationDetails.user_first_name)
                End Sub)

@@ -81,6 +81,23 @@ Module StandIns
         Environment.SetEnvironmentVariable("VALVINOR_UNIT_PORT", port.ToString)
     End Sub
 
+    ' What CommsProgressBar_Load does before a job: connect, name the unit; returns whether it is
+    ' registered.
+    Public Function Connect() As Boolean
+        Assert.True(FindSSDevice())
+        SS_Connected = True
+        If Micro Then
+            ConnectMicro()
+            DeviceName = "daldevan Micro"
+            Assert.True(GetMicroDetails())
+        Else
+            DeviceName = "daldevan"
+            Assert.True(GetSelnevexDetails())
+            StrokeIndexSupport = CInt(ssUserDetails.model_id) > 4 And ssUserDetails.sw_version(3) >= 7
+        End If
+        Return IsRegistered()
+    End Function
+
     Public Sub StopStandIns()
         For Each p As Process In started
             Try
