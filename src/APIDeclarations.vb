@@ -86,11 +86,11 @@ Module APIDeclarations
     Public Declare Function SetupCopyOEMInf Lib "setupapi.dll" _
          (<MarshalAs(UnmanagedType.LPStr)> ByVal SourceInfFileName As String, _
           <MarshalAs(UnmanagedType.LPStr)> ByVal OEMSourceMediaLocation As String, _
-          ByVal OEMSourceMediaType As Long, _
-          ByVal CopyStyle As Long, _
+          ByVal OEMSourceMediaType As Integer, _
+          ByVal CopyStyle As Integer, _
           <MarshalAs(UnmanagedType.LPStr)> ByVal DestinationInfFileName As String, _
-          ByVal DestinationInfFileNameSize As Long, _
-          ByRef RequiredSize As Long, _
+          ByVal DestinationInfFileNameSize As Integer, _
+          ByRef RequiredSize As Integer, _
           <MarshalAs(UnmanagedType.LPStr)> ByVal DestinationInfFileNameComponent As String) As Boolean
 
     <DllImport("user32.dll")> _

@@ -148,7 +148,7 @@ Module FileIODeclarations
     ''' </summary>
     Public Declare Function WaitForSingleObject Lib "kernel32.dll" (ByVal hHandle As Integer, ByVal dwMilliseconds As Integer) As Integer
 
-    Public Declare Function WriteFile Lib "kernel32.dll" (ByVal hFile As Integer, ByVal lpBuffer As Byte(), ByVal nNumberOfBytesToWrite As Integer, ByRef lpNumberOfBytesWritten As Integer, ByRef lpOverlapped As OVERLAPPED) As Long
+    Public Declare Function WriteFile Lib "kernel32.dll" (ByVal hFile As Integer, ByVal lpBuffer As Byte(), ByVal nNumberOfBytesToWrite As Integer, ByRef lpNumberOfBytesWritten As Integer, ByRef lpOverlapped As OVERLAPPED) As Integer
 
     ''' <summary>
     ''' Milliseconds, used by SetPortParameters as ReadTotalTimeoutConstant, which is how long each

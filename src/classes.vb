@@ -14,8 +14,8 @@ Module SystemDeclarations
 
 #Region "Functions"
 
-    Declare Function GetSystemDefaultLCID Lib "kernel32.dll" () As Long
-    Declare Function GetLocaleInfo Lib "kernel32.dll" (ByVal Locale As Long, ByVal LCType As Long, ByVal lpLCData As String, ByVal cchData As Long) As Long
+    Declare Function GetSystemDefaultLCID Lib "kernel32.dll" () As Integer
+    Declare Function GetLocaleInfo Lib "kernel32.dll" (ByVal Locale As Integer, ByVal LCType As Integer, ByVal lpLCData As String, ByVal cchData As Integer) As Integer
 
 
 #End Region

@@ -60,7 +60,7 @@ typedef struct {           /* Win32 COMMTIMEOUTS, 20 bytes */
 static __thread uint32_t last_error;
 
 API void SetLastError(uint32_t code) { last_error = code; errno = (int)code; }
-API int64_t GetLastError(void) { return (int64_t)last_error; }   /* declared As Long */
+API uint32_t GetLastError(void) { return last_error; }
 
 /* ---- handle table ---- */
 #define NHANDLES 64
@@ -221,7 +221,7 @@ API int ReadFile(int h, uint8_t *buf, uint32_t n, uint32_t *nread, void *overlap
     return 1;
 }
 
-API int64_t WriteFile(int h, const uint8_t *buf, uint32_t n, uint32_t *nwritten, void *overlapped)
+API int WriteFile(int h, const uint8_t *buf, uint32_t n, uint32_t *nwritten, void *overlapped)
 {
     struct port *p = get_port(h);
     uint32_t done = 0;

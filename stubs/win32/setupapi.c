@@ -156,8 +156,8 @@ static int mkdirs(char *path)
     return mkdir(path, 0755) && errno != EEXIST ? -1 : 0;
 }
 
-API int SetupCopyOEMInf(const char *src, const char *media, int64_t media_type, int64_t style,
-                        char *dest, int64_t dest_size, int64_t *required, char *component)
+API int SetupCopyOEMInf(const char *src, const char *media, uint32_t media_type, uint32_t style,
+                        char *dest, uint32_t dest_size, uint32_t *required, char *component)
 {
     char from[4096], dir[4096], to[4200], buf[8192];
     const char *env = getenv("VALVINOR_DRIVER_DIR"), *home = getenv("HOME");
@@ -187,9 +187,9 @@ API int SetupCopyOEMInf(const char *src, const char *media, int64_t media_type, 
     if (fclose(out)) { SetLastError(ERROR_ACCESS_DENIED); return 0; }
 done:
     n = strlen(to) + 1;
-    if (required) *required = (int64_t)n;
+    if (required) *required = (uint32_t)n;
     if (dest && dest_size > 0) {
-        if ((int64_t)n > dest_size) { SetLastError(ERROR_INSUFFICIENT_BUFFER); return 0; }
+        if (n > dest_size) { SetLastError(ERROR_INSUFFICIENT_BUFFER); return 0; }
         memcpy(dest, to, n);
     }
     SetLastError(0);
