@@ -91,7 +91,7 @@ Module FileIO
                 ' ReadFile returns with zero bytes when nothing arrives within the port's read
                 ' timeout, so this spins until data comes or the timer sets commsTimeOut.
                 While readBytesRead = 0 And commsTimeOut = False
-                    If ReadFile(myRS232Handle, tempBuff, MAX_PACKET_SIZE, readBytesRead, rdOS) = 0 Then Return False 'Reads packet from port into small temporary buffer. Max packet size is 8 + 255 = 263 bytes.
+                    If ReadFile(myRS232Handle, tempBuff, MAX_PACKET_SIZE, readBytesRead, rdOS) = 0 Then serialTimer.Stop() : Return False 'Reads packet from port into small temporary buffer. Max packet size is 8 + 255 = 263 bytes.
                     Application.DoEvents()
 
                     ' packetwaitCount counts ReadFile calls over the whole try, not just the
@@ -262,6 +262,8 @@ Module FileIO
         Res = WriteFile(myRS232Handle, oBuffer, oLen, bytesWritten, wrOS)
 
         retVal = WaitForSingleObject(wrOS.hEvent, timerReqTmr)
+        ' The wait is over, so the event is released; GetOverlappedResult below no longer needs it.
+        CloseHandle(wrOS.hEvent)
         ' Any other wait result falls through and returns OverlappedRes, which is still False.
         Select Case retVal
             Case WAIT_OBJECT_0
@@ -276,6 +278,7 @@ Module FileIO
                     Res2 = ReadFile(myRS232Handle, iBuffer, MAX_PACKET_SIZE, bytesRead, rdOS)
                     'wait for result
                     dwWaitResult = WaitForSingleObject(rdOS.hEvent, timerResponseTmr)
+                    CloseHandle(rdOS.hEvent)
                     Select Case dwWaitResult
                         Case WAIT_OBJECT_0
                             ' the operation completed successfully
@@ -322,13 +325,15 @@ Module FileIO
         Res = ReadFile(myRS232Handle, iBuf, MAX_PACKET_SIZE, BytesRead, rdOS)
         'wait for result
         rc = WaitForSingleObject(rdOS.hEvent, timerGetPacketTmr)
+        ' The wait is over, so the event is released; GetOverlappedResult below no longer needs it.
+        CloseHandle(rdOS.hEvent)
 
         Select Case rc
             Case WAIT_OBJECT_0
                 'read complete
                 ' “WAIT_OBJECT_0” the specified object is signaled
                 'get number of bytes read from the device
-                rc = GetOverlappedResult(myRS232Handle, rdOS, dwWaitResult, True)
+                rc = GetOverlappedResult(myRS232Handle, rdOS, BytesRead, True)
 
                 If rc Then ReceiveResult = True
             Case WAIT_TIMEOUT
