@@ -35,9 +35,9 @@ Module MicroDeclarations
     Public STRT() As Byte = System.Text.Encoding.ASCII.GetBytes("$STRT" & vbCr)
     Public NCFR() As Byte = System.Text.Encoding.ASCII.GetBytes("$NCFR" & vbCr)
     ''' <summary>
-    ''' Unlike the other commands, this one ends in a space and Chr(148), with no carriage return.
+    ''' Unlike the other commands, this one ends in a space and the byte 148, with no carriage return.
     ''' </summary>
-    Public CRDC() As Byte = System.Text.Encoding.ASCII.GetBytes("$CRDC " & Chr(148))
+    Public CRDC() As Byte = System.Text.Encoding.ASCII.GetBytes("$CRDC ").Concat({CByte(148)}).ToArray
     Public CRCA() As Byte = System.Text.Encoding.ASCII.GetBytes("$CRCA" & vbCr)
     Public RDSN() As Byte = System.Text.Encoding.ASCII.GetBytes("$RDSN" & vbCr)
     Public FDIS() As Byte = System.Text.Encoding.ASCII.GetBytes("$EXIT" & vbCr)

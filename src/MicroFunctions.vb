@@ -248,7 +248,7 @@ Module MicroFunctions
         Dim inptr As Integer
         Dim inBuffer(512) As Byte
 
-        SendReceiveMicroPacket(MicroDeclarations.FCON, MicroDeclarations.FCON.Length, inBuffer, inptr)
+        ConnectMicro = SendReceiveMicroPacket(MicroDeclarations.FCON, MicroDeclarations.FCON.Length, inBuffer, inptr)
 
         Return ConnectMicro
     End Function
@@ -257,7 +257,7 @@ Module MicroFunctions
         Dim inptr As Integer
         Dim inBuffer(512) As Byte
 
-        SendReceiveMicroPacket(MicroDeclarations.FDIS, MicroDeclarations.FDIS.Length, inBuffer, inptr)
+        DisconnectMicro = SendReceiveMicroPacket(MicroDeclarations.FDIS, MicroDeclarations.FDIS.Length, inBuffer, inptr)
 
         Return DisConnectMicro
     End Function
@@ -278,15 +278,17 @@ Module MicroFunctions
         Dim True_or_False As Boolean = False
         Dim xCount As Integer = 0
 
-        crPosn = 6    'start of buffer
-        arrayPtr = 0    'ptr to outgoing buffer
         BytesRead = -1  'no bytes in buffer
-
-        Array.Clear(inBuffer, 0, inBuffer.Length) 'clean the array
 
         Dim myOverLap As New OVERLAPPED 'need this to make the winapi call
 
         While Not True_or_False And xCount < 3
+
+            ' Every send starts the reply afresh, so bytes of an earlier, incomplete reply are
+            ' dropped.
+            crPosn = 6    'start of buffer
+            arrayPtr = 0    'ptr to outgoing buffer
+            Array.Clear(inBuffer, 0, inBuffer.Length) 'clean the array
 
             If ClearCommError(myRS232Handle, ecb, 0) = False Then Return False
             If PurgeComm(myRS232Handle, PURGE_TXCLEAR Or PURGE_RXCLEAR) = False Then Return False
@@ -318,11 +320,12 @@ Module MicroFunctions
                     arrayPtr += BytesRead                                   'increment the buffer ptr
 
                     ' For this command, the reply is read as fixed 21-byte records from offset 6
-                    ' (6, 27, 48, ...) and is complete when a record starts with a zero byte.
+                    ' (6, 27, 48, ...) and is complete when a received record starts with a zero
+                    ' byte. A record not yet received is waited for.
                     If (oBuffer(3) = &O114 And oBuffer(4) = &O123) = True Then 'look for actual config list
                         If (inBuffer(3) = &O103 And inBuffer(4) = &O116) = True Then
                             For i = 0 To inBuffer.Length
-                                If crPosn >= inBuffer.Length Then Exit For
+                                If crPosn >= arrayPtr Then Exit For
                                 If inBuffer(crPosn) = 0 Then
                                     True_or_False = True
                                     Exit For
@@ -332,14 +335,14 @@ Module MicroFunctions
                         End If
                     ElseIf (oBuffer(3) = &O123 And oBuffer(4) = &O116) = True Then
                         ' Look for MCRN for smodel
-                        For i = 0 To Math.Min(BytesRead, inBuffer.Length - 1)
+                        For i = 0 To arrayPtr - 1
                             If inBuffer(i) = &HD Then
                                 True_or_False = True ' =  mcr found at pos crPosn
                                 Exit For
                             End If
                         Next
                     Else
-                        For i = 0 To Math.Min(BytesRead, inBuffer.Length - 1)
+                        For i = 0 To arrayPtr - 1
                             If inBuffer(i) = &HD Then
                                 True_or_False = True
                             End If
@@ -405,7 +408,7 @@ Module MicroFunctions
                     Array.Copy(iBuffer, 0, inBuffer, arrayPtr, BytesRead) 'write to outgoing buffer
                     arrayPtr += BytesRead                                   'increment the buffer ptr
 
-                    For i = 0 To Math.Min(BytesRead, inBuffer.Length - 1)
+                    For i = 0 To arrayPtr - 1
                         ' Any 0x43 or 0x06 byte anywhere in the received data counts as success;
                         ' the scan starts at index 0, not at the newest bytes.
                         If inBuffer(i) = &H43 Or inBuffer(i) = &H6 Then True_or_False = True

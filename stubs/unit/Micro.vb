@@ -1,7 +1,7 @@
 ' golfunit: the golf GPS unit stand-in's Micro exchange (spec 3): "$XXXX" ASCII commands ended
 ' by CR ($CRDC by its NUL or a pause) and an XMODEM-CRC course upload, answered from the Micro's
 ' course names in Program.vb. An uploaded course is listed under the name its data starts with
-' (1-31 printable characters ended by NUL), else as COURSE_<CRC of the data>; the same name
+' (1-20 printable characters ended by NUL), else as COURSE_<CRC of the data>; the same name
 ' replaces the old entry. A full list or an empty upload gets NAK for EOT, a $CRDC naming no
 ' listed course gets "$NODC" without CR, so the program sees no answer.
 Module Micro
@@ -79,15 +79,15 @@ Module Micro
         Return Text.Encoding.ASCII.GetBytes(r)
     End Function
 
-    ' "$OKCN", the course count, then each name as length byte + name, then 0 (at most 2000 bytes).
+    ' "$OKCN", the course count, then each name in a 21-byte record (length byte 20, the name
+    ' padded with zeros to 20 bytes), then 0 where the next record would start (at most 2000 bytes).
     Function CourseList() As Byte()
         Dim r As New List(Of Byte)(Text.Encoding.ASCII.GetBytes("$OKCN"))
         r.Add(CByte(Math.Min(255, microNames.Count)))
         For Each nm In microNames
-            Dim b = Text.Encoding.ASCII.GetBytes(nm).Take(31).ToArray()
-            If r.Count + b.Length + 2 > 2000 Then Exit For
-            r.Add(CByte(b.Length))
-            r.AddRange(b)
+            If r.Count + 22 > 2000 Then Exit For
+            r.Add(20)
+            r.AddRange(Text.Encoding.ASCII.GetBytes(nm.PadRight(20, ChrW(0)).Substring(0, 20)))
         Next
         r.Add(0)
         Console.WriteLine("micro $CRLS -> " & microNames.Count & " courses")
@@ -110,7 +110,7 @@ Module Micro
             n -= 1
         End While
         Dim z = Array.IndexOf(d, CByte(0))
-        Dim name = If(z >= 1 AndAlso z <= 31 AndAlso d.Take(z).All(Function(c) c >= 32 And c < 127), Ascii(d, 0, z), "COURSE_" & Crc16(d, 0, n).ToString("X4"))
+        Dim name = If(z >= 1 AndAlso z <= 20 AndAlso d.Take(z).All(Function(c) c >= 32 And c < 127), Ascii(d, 0, z), "COURSE_" & Crc16(d, 0, n).ToString("X4"))
         If n = 0 OrElse (Not microNames.Contains(name) AndAlso microNames.Count >= capacity) Then
             Console.WriteLine("micro EOT refused")
             Return New Byte() {&H15}
