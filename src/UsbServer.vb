@@ -43,6 +43,7 @@ Module UsbServer
             ' open fail.
             If Not myRS232Handle = 0 Then
                 Call FileIODeclarations.CloseHandle(myRS232Handle)
+                myRS232Handle = 0
                 Application.DoEvents()
             End If
 
@@ -103,6 +104,12 @@ Module UsbServer
                                 If Port > 9 Then Path = "\\.\" & Path
                                 'open
                                 myRS232Handle = FileIODeclarations.CreateFile(Path, FileIODeclarations.GENERIC_READ Or FileIODeclarations.GENERIC_WRITE, 0&, sec, FileIODeclarations.OPEN_EXISTING, 0&, 0&)
+                                ' A port that another program holds cannot be opened: the unit is
+                                ' not found.
+                                If myRS232Handle = FileIODeclarations.INVALID_HANDLE_VALUE Then
+                                    myRS232Handle = 0
+                                    Exit While
+                                End If
                                 ' Only the rdmDef ID gets v4. Every other matched ID, including
                                 ' rdm and rdm2, gets v3.
                                 If InStr(myGuidString4, rdmDef, CompareMethod.Text) > 0 Then
@@ -132,8 +139,6 @@ Module UsbServer
                     DeviceIndex = DeviceIndex + 1
                 End While
             End If
-            ' The device list is released whether or not a port matched.
-            Call APIDeclarations.SetupDiDestroyDeviceInfoList(DeviceInfoSet)
             'look for smartSwing
             If Not Found Then
                 If FindSS9000X() = True Then
@@ -150,6 +155,9 @@ Module UsbServer
 
         Catch ex As Exception
             HandleException(moduleName, ex)
+        Finally
+            ' The device list is released whether or not a port matched, and after an exception.
+            Call APIDeclarations.SetupDiDestroyDeviceInfoList(DeviceInfoSet)
         End Try
     End Function
 
@@ -216,7 +224,7 @@ Module UsbServer
             'closePort
             If Not PortFound Then
                 ' No known port is present, so any handle opened earlier is closed.
-                If Not myRS232Handle = 0 Then Call FileIODeclarations.CloseHandle(myRS232Handle)
+                If Not myRS232Handle = 0 Then Call FileIODeclarations.CloseHandle(myRS232Handle) : myRS232Handle = 0
             End If
             Call APIDeclarations.SetupDiDestroyDeviceInfoList(DeviceInfoSet)
             If Not PortFound Then
