@@ -591,8 +591,8 @@ Module selnevexFunctions
                 CancelCommunications = False
                 selnevexFunctions.UpdateProgressBar(False)
                 selnevexFunctions.UpdateProgressBar(False)
-                ' SuccessFlag reflects only the most recent packet.
-                Return SuccessFlag
+                ' The course was not read to its end.
+                Return False
             End If
 
         Next
@@ -746,7 +746,8 @@ Module selnevexFunctions
         ' Fills 41 entries, from slotNumber-1 through slotNumber+39. The 41st is the first entry
         ' of the next block of 40, and the next call rewrites it. 41 entries need 2 + 41 * 42 =
         ' 1724 bytes, which fits within 7 * 280. Every index touched must already have its arrays
-        ' allocated, and the loop stops after index 1070. ptr starts at its default of 0.
+        ' allocated, so the loop stops after index 1070 or after the capacity, the last entry that
+        ' GetCourseList allocates. ptr starts at its default of 0.
         For ptr2 = slotNumber - 1 To slotNumber + 39
             Array.Copy(mailboxData, 2 + ptr, ssCourseList(ptr2).course_slot, 0, 2)
             Array.Copy(mailboxData, 4 + ptr, ssCourseList(ptr2).web_id, 0, 4)
@@ -755,7 +756,7 @@ Module selnevexFunctions
             Array.Copy(mailboxData, 12 + ptr, ssCourseList(ptr2).course_name, 0, 30)
             Array.Copy(mailboxData, 42 + ptr, ssCourseList(ptr2).game_valid, 0, 2)
             ptr = ptr + 42
-            If ptr2 > 1069 Then
+            If ptr2 > 1069 Or ptr2 >= MaxNumberOfCourses Then
                 Exit For
             End If
         Next
@@ -982,7 +983,7 @@ Module selnevexFunctions
             If SS_Connected = False Or CancelCommunications = True Then
                 CancelCommunications = False
                 selnevexFunctions.UpdateProgressBar(False)
-                Return Success
+                Return False
             End If
 
         Next
