@@ -68,8 +68,8 @@ Public Class Desktop
     Private Sub btnEditUserDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditUserDetails.Click
 
         ' The PIN dialog closes before its pinNumber is copied into cmdID, and that happens before
-        ' the details dialog opens.
-        UserPin.ShowDialog()
+        ' the details dialog opens. Closed without OK, nothing opens.
+        If UserPin.ShowDialog() <> DialogResult.OK Then Exit Sub
         cmdID = UserPin.pinNumber
         CommandAction = "edituser"
         UserDetails.ShowDialog()
@@ -87,11 +87,6 @@ Public Class Desktop
                 btnDownloadCourse.Enabled = True
             End If
 
-            If Micro Or SS9000X = True Then
-                btnManageGames.Enabled = False
-            End If
-
-
         ElseIf CommandAction = "renew" Then
             ' Success here is DialogResult.Yes, not OK as for registration.
             RenewDaldevanSubscription.ShowDialog()
@@ -103,6 +98,10 @@ Public Class Desktop
                 btnManageGames.Enabled = True
                 btnDownloadCourse.Enabled = True
             End If
+        End If
+        ' After registering or renewing, Manage Games stays off for these devices.
+        If Micro Or SS9000X = True Then
+            btnManageGames.Enabled = False
         End If
         ' Runs on every path, including a cancelled dialog or an unmatched CommandAction.
         CommsProgressBar.Visible = False

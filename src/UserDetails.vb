@@ -136,18 +136,20 @@ Public Class UserDetails
                         ' The new registration's state and membership (subscription_type, which
                         ' the course list counts slots by) are read back from the server.
                         IsRegistered()
-                        ' "DateRegistered=" is 15 characters, so +16 starts one character past the
-                        ' "=" and takes 10 characters from there. If the marker is absent, InStr
-                        ' returns 0 and the read starts at position 16 of the whole reply.
+                        ' "DateRegistered=" is 15 characters, so +16 skips the opening quote of
+                        ' DateRegistered="yyyy-mm-dd" and takes the 10 characters of the date. If
+                        ' the marker is absent, InStr returns 0 and the read starts at position 16
+                        ' of the whole reply.
                         field1 = Mid(sqlResult, InStr(sqlResult, "DateRegistered=") + 16, 10)
-                        ssUserDetails.owners_name = UserFirstName.Text & " " & UserLastName.Text
+                        ' Cut to the device's 30, 40 and 16 characters, as on edit.
+                        ssUserDetails.owners_name = Mid(UserFirstName.Text & " " & UserLastName.Text, 1, 30)
                         If Len(UserStreet2.Text) > 0 Then
-                            ssUserDetails.owners_address = UserStreet1.Text & " | " & UserStreet2.Text & " | " & UserCity.Text
+                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | " & UserStreet2.Text & " | " & UserCity.Text, 1, 40)
                         Else
-                            ssUserDetails.owners_address = UserStreet1.Text & " | . | " & UserCity.Text
+                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | . | " & UserCity.Text, 1, 40)
                         End If
 
-                        ssUserDetails.owners_telephone = UserTelephone.Text
+                        ssUserDetails.owners_telephone = Mid(UserTelephone.Text, 1, 16)
                         DateToSsFormat(field1, regDate)
                         ssUserDetails.reg_date(0) = (regDate >> 8) And &HFF
                         ssUserDetails.reg_date(1) = regDate And &HFF

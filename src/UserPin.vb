@@ -10,6 +10,7 @@ Public Class UserPin
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         pinNumber = tbxPinNumber.Text
+        DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
