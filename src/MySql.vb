@@ -45,7 +45,7 @@ Module MySql
             WebReq.Timeout = 60000
             WebReq.ReadWriteTimeout = 60000
             Net.ServicePointManager.Expect100Continue = False
-            PostBytes = System.Text.Encoding.ASCII.GetBytes(RequestData)
+            PostBytes = System.Text.Encoding.UTF8.GetBytes(RequestData)
             ContentLength = PostBytes.Length
 
             WebReq.ContentLength = ContentLength
@@ -94,6 +94,9 @@ Module MySql
                    ex.Message, MsgBoxStyle.Critical, "Internet Communication Error")
             GetMySqlData = False
             InternetDown = True
+        Finally
+            ' Closing the response releases its stream and connection after an exception too.
+            If WebResp IsNot Nothing Then WebResp.Close()
         End Try
     End Function
 
@@ -101,8 +104,8 @@ Module MySql
         Dim RequestData As String
         RequestData = ""
         ' Create request string
-        RequestData = "order_number=" & orderNumber
-        RequestData = RequestData & "&email_address=" & email
+        RequestData = "order_number=" & AddEscapeCodes(orderNumber)
+        RequestData = RequestData & "&email_address=" & AddEscapeCodes(email)
         RequestData = RequestData & "&ssid=" & ssUserDetails.decimal_serial_number
         RequestData = RequestData & "&model_id=" & ssUserDetails.model_id
         If GetMySqlData("renew_subscription.php?", RequestData, xmlData) Then
@@ -571,7 +574,7 @@ Module MySql
 
             xmlData = ""
 
-            If GetMySqlData("courses.php?", "CountryCode=" & CountryCode & "&RegionCode=" & Regioncode & "&SubRegionCode=0" & "&DBCode=" & DBCode & "&CourseName=" & CourseName & "&page=" & CStr(CurrentPage), xmlData) Then
+            If GetMySqlData("courses.php?", "CountryCode=" & CountryCode & "&RegionCode=" & Regioncode & "&SubRegionCode=0" & "&DBCode=" & DBCode & "&CourseName=" & AddEscapeCodes(CourseName) & "&page=" & CStr(CurrentPage), xmlData) Then
 
                 reader = New XmlTextReader(New IO.StringReader(xmlData))
                 reader.Read()  ' Skip the root element
@@ -763,18 +766,18 @@ Module MySql
 
         If GetMySqlData("course_submit.php?", "SSID=" & ssUserDetails.decimal_serial_number & _
                 "&CourseID=" & CourseID & _
-                "&Name=" & ssCourseData.name & _
-                "&Address=" & ssCourseData.address & _
-                "&City=" & ssCourseData.city & _
+                "&Name=" & AddEscapeCodes(ssCourseData.name) & _
+                "&Address=" & AddEscapeCodes(ssCourseData.address) & _
+                "&City=" & AddEscapeCodes(ssCourseData.city) & _
                 "&RegionCode=" & ssCourseData.region & _
                 "&CountryCode=" & ssCourseData.country & _
-                "&ZipCode=" & ssCourseData.postcode & _
-                "&Phone=" & ssCourseData.telephone & _
-                "&Fax=" & ssCourseData.facsimile & _
-                "&Website=" & ssCourseData.website & _
-                "&Email=" & ssCourseData.email & _
-                "&CoursePro=" & ssCourseData.pro_name & _
-                "&CourseProEmail=" & ssCourseData.pro_email & _
+                "&ZipCode=" & AddEscapeCodes(ssCourseData.postcode) & _
+                "&Phone=" & AddEscapeCodes(ssCourseData.telephone) & _
+                "&Fax=" & AddEscapeCodes(ssCourseData.facsimile) & _
+                "&Website=" & AddEscapeCodes(ssCourseData.website) & _
+                "&Email=" & AddEscapeCodes(ssCourseData.email) & _
+                "&CoursePro=" & AddEscapeCodes(ssCourseData.pro_name) & _
+                "&CourseProEmail=" & AddEscapeCodes(ssCourseData.pro_email) & _
                 "&PinData=" & _
                 "&MappedVersion=1" & _
                 "&MappingStatus=1" & _
@@ -823,20 +826,20 @@ Module MySql
 
         If GetMySqlData("selnevex_submit.php?", "SSID=" & ssUserDetails.decimal_serial_number & _
                 "&SSModelID=" & GetModelId(selnevexDetails) & _
-                "&FirstName=" & UserDetails.UserFirstName.Text & _
-                "&LastName=" & UserDetails.UserLastName.Text & _
+                "&FirstName=" & AddEscapeCodes(UserDetails.UserFirstName.Text) & _
+                "&LastName=" & AddEscapeCodes(UserDetails.UserLastName.Text) & _
                 "&Sex=" & sex & _
-                "&Alias=" & Mid(UserDetails.UserFirstName.Text, 1, 3) & Mid(UserDetails.UserLastName.Text, 1, 3) & Mid(ssUserDetails.decimal_serial_number, Len(ssUserDetails.decimal_serial_number) / 2, 3) & _
-                "&Address=" & location & _
-                "&ZipCode=" & UserDetails.UserPostCode.Text & _
+                "&Alias=" & AddEscapeCodes(Mid(UserDetails.UserFirstName.Text, 1, 3) & Mid(UserDetails.UserLastName.Text, 1, 3)) & Mid(ssUserDetails.decimal_serial_number, Len(ssUserDetails.decimal_serial_number) / 2, 3) & _
+                "&Address=" & AddEscapeCodes(location) & _
+                "&ZipCode=" & AddEscapeCodes(UserDetails.UserPostCode.Text) & _
                 "&CountryCode=" & UserDetails.UserCountryComboBox.SelectedValue.ToString & _
                 "&RegionCode=" & UserDetails.UserRegionComboBox.SelectedValue.ToString & _
                 "&SubRegionCode=0" & _
-                "&Telephone=" & UserDetails.UserTelephone.Text & _
-                "&Email=" & UserDetails.UserEmail.Text & _
+                "&Telephone=" & AddEscapeCodes(UserDetails.UserTelephone.Text) & _
+                "&Email=" & AddEscapeCodes(UserDetails.UserEmail.Text) & _
                 "&SubscriptionType=" & subscription & _
                 "&DBCode=1" & _
-                "&Pin=" & UserDetails.UserPin.Text, _
+                "&Pin=" & AddEscapeCodes(UserDetails.UserPin.Text), _
                 xmlData) Then
             SelnevexSubmit = True
         Else
@@ -1326,7 +1329,8 @@ Module MySql
 
         Escapedstring = ""
 
-        For CurrentPos = 1 To sBuffer.Length
+        ' Len takes Nothing as "", as the concatenations it is used in do.
+        For CurrentPos = 1 To Len(sBuffer)
             CurrentChar = Mid(sBuffer, CurrentPos, 1)
             Select Case CurrentChar
                 Case "&"

@@ -15,7 +15,7 @@ Module SS9000XFunctions
          If GetFtpFile(course_url, courseID, course_subdir, course_username, course_password) Then
             ' The zip is named by courseID. With replaceFile False, course folders already on the
             ' drive are left as they are.
-            If DownLoadSS9000XCourseData(courseID, course_subdir, "golf\data", False) Then
+            If DownLoadSS9000XCourseData(courseID, course_subdir, "golf\data\", False) Then
                ' The server is acknowledged only after extraction succeeds.
                SelnevexAckDownload(ssUserDetails.decimal_serial_number, courseID)
                Return True
@@ -62,7 +62,8 @@ Module SS9000XFunctions
       Next
       UpdateProgressBar(True, "", 0, False, False)
       courseDirectoryNames = courseDirectoryNames.TrimEnd(","c)
-      Get9000xList(update, courseDirectoryNames, courses)
+      ' Without the whole list the ini on the drive is kept as it is.
+      If Not Get9000xList(update, courseDirectoryNames, courses) Then Return False
       ' For course_sm, entries already in the old ini keep their place unless their ID starts with
       ' "sm". Their field order differs between writers, so the ini is parsed rather than copied.
       If courseIniFile = "course_sm" Then
@@ -298,7 +299,7 @@ Module SS9000XFunctions
       End If
       Try
          ' aerialOverview is sent as the text "True" or "False".
-         If GetMySqlData(course_id, "&country=" & country & "&region=" & region & "&update=" & aerialOverview & "&courseName=" & courseName, xmlString) Then
+         If GetMySqlData(course_id, "&country=" & country & "&region=" & region & "&update=" & aerialOverview & "&courseName=" & AddEscapeCodes(courseName), xmlString) Then
             reader = New XmlTextReader(New StringReader(xmlString))
             ' Again, use the populated course_file string to populate course list view
             gridView.Rows.Clear()
@@ -373,6 +374,7 @@ Module SS9000XFunctions
             Return True
          End If
       Catch ex As Exception
+         If writer IsNot Nothing Then writer.Close()
          Return False
       End Try
    End Function
@@ -393,23 +395,26 @@ Module SS9000XFunctions
       updatedIndex = 255
       lonlatIndex = 255
       mm = Golf_Ini_Load_Start(filePath)
-      While Golf_Ini_Load_Next(id, idIndex, name, nameIndex, club, clubIndex, country, countryIndex, _
-            state, stateIndex, city, cityIndex, updated, updatedIndex, _
-            lonlat, lonlatIndex)
-         course.courseId = GetString(id)
-         course.courseName = GetString(name)
-         course.clubName = GetString(club)
-         course.country = GetString(country)
-         course.state = GetString(state)
-         course.city = GetString(city)
-         course.updateTime = GetString(updated)
-         course.lonlat = GetString(lonlat)
-         ' SortedList.Add throws on a duplicate course ID, so a file listing an ID twice fails to
-         ' load.
-         courseIni.Add(course.courseId, course)
-      End While
-      ' Load_End is always paired with Load_Start once reading stops.
-      Golf_Ini_Load_End()
+      Try
+         While Golf_Ini_Load_Next(id, idIndex, name, nameIndex, club, clubIndex, country, countryIndex, _
+               state, stateIndex, city, cityIndex, updated, updatedIndex, _
+               lonlat, lonlatIndex)
+            course.courseId = GetString(id)
+            course.courseName = GetString(name)
+            course.clubName = GetString(club)
+            course.country = GetString(country)
+            course.state = GetString(state)
+            course.city = GetString(city)
+            course.updateTime = GetString(updated)
+            course.lonlat = GetString(lonlat)
+            ' SortedList.Add throws on a duplicate course ID, so a file listing an ID twice fails to
+            ' load.
+            courseIni.Add(course.courseId, course)
+         End While
+      Finally
+         ' Load_End is always paired with Load_Start once reading stops, a duplicate ID too.
+         Golf_Ini_Load_End()
+      End Try
       Return courseIni
    End Function
    Public Function CreateCourseIniFile(ByVal fileName As String, ByVal courses As List(Of ss9000xCourse)) As Boolean
@@ -460,6 +465,7 @@ Module SS9000XFunctions
       Catch ex As Exception
          MessageBox.Show("Windows Exception: " & ex.Message)
          ret = Golf_Ini_Save_End()
+         Exit Function
       End Try
       ret = Golf_Ini_Save_End()
    End Function
@@ -486,10 +492,10 @@ Module SS9000XFunctions
       End Try
    End Function
    Public Function GetString(ByVal input() As Byte) As String
-      ' Returns the bytes before the first zero as ASCII. Bytes above 0x7F decode as "?".
-      For idx As Integer = 0 To input.Length
+      ' Returns the bytes before the first zero as UTF-8, as StrToBuffer writes them.
+      For idx As Integer = 0 To input.Length - 1
          If input(idx) = 0 Then
-            Return System.Text.Encoding.ASCII.GetString(input, 0, idx)
+            Return System.Text.Encoding.UTF8.GetString(input, 0, idx)
          End If
       Next
       Return ""

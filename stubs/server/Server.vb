@@ -54,7 +54,7 @@ Module Server
         Dim body As String
         Using ms As New MemoryStream
             ctx.Request.InputStream.CopyTo(ms)
-            body = Encoding.GetEncoding(28591).GetString(ms.ToArray)
+            body = Encoding.UTF8.GetString(ms.ToArray)
         End Using
         Dim isPage = name = "register.php" OrElse name = "renew.php" OrElse name = "upgrade.php" OrElse name = "license.php" OrElse name = "changes.php" OrElse path.StartsWith("/test/")
         ' Scripts: the program's raw bodies keep "+" (it never encodes a space). Pages: browser forms.
