@@ -246,7 +246,7 @@ Public Class CourseDownloads
                 DownloadCourseToSelnevexPictureBox.Enabled = True
                 DatabaseGridView.Focus()
             Else
-                DownloadCourseToSelnevexPictureBox.Enabled = True
+                DownloadCourseToSelnevexPictureBox.Enabled = False
             End If
             UpdateProgressBar(False, "", 0, False, False)
         End If

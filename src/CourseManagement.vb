@@ -844,8 +844,8 @@ Public Class CourseManagement
                 OutParGridView.Rows(pr).Cells("outPar").Value = "0"
             End If
 
-            ' Only values above 6 are flagged here.
-            If Val(OutParGridView.Rows(pr).Cells("outPar").Value) > 6 Then
+            ' Pars outside 3 to 6 are flagged, a blank ("0") or a letter (Val gives 0) among them.
+            If Val(OutParGridView.Rows(pr).Cells("outPar").Value) < 3 Or Val(OutParGridView.Rows(pr).Cells("outPar").Value) > 6 Then
                 OutParGridView.Rows(pr).Cells("outpar").Style.ForeColor = Color.Red
                 ErrVal = True
             Else
@@ -856,7 +856,7 @@ Public Class CourseManagement
                 InParGridView.Rows(pr).Cells("inPar").Value = "0"
             End If
 
-            If Val(InParGridView.Rows(pr).Cells("inPar").Value) > 6 Then
+            If Val(InParGridView.Rows(pr).Cells("inPar").Value) < 3 Or Val(InParGridView.Rows(pr).Cells("inPar").Value) > 6 Then
                 InParGridView.Rows(pr).Cells("inpar").Style.ForeColor = Color.Red
                 ErrVal = True
             Else

@@ -2935,24 +2935,23 @@ Module Regions
                     ' any row is read.
                     RegionsDatabaseVersion = CountryRegionRow(1)
                     RegionText = reader.ReadLine
-                    ' ReadLine returns Nothing at end of file. A blank line also compares equal to
-                    ' Nothing in VB, so reading stops at the first blank line and any rows after
-                    ' it are never loaded.
-                    Do Until RegionText = Nothing
+                    ' ReadLine returns Nothing at end of file. A blank line is passed over.
+                    Do Until RegionText Is Nothing
                         ' This is a plain comma split with no quoting. A field that contains a
                         ' comma moves the later fields along by one position.
                         CountryRegionRow = RegionText.Split(Convert.ToChar(","))
                         ' The four fields are passed in file order. A line with fewer than four
-                        ' fields throws, and the rows added before it stay in the list. Because
-                        ' the list is then non-empty, all lookups use that partial list.
-                        CountryRegionList.Add(New SystemFunctions.CountryRegions(CountryRegionRow(0), CountryRegionRow(1), CountryRegionRow(2), CountryRegionRow(3)))
+                        ' fields throws, and the rows added before it are dropped below.
+                        If RegionText <> "" Then CountryRegionList.Add(New SystemFunctions.CountryRegions(CountryRegionRow(0), CountryRegionRow(1), CountryRegionRow(2), CountryRegionRow(3)))
                         RegionText = reader.ReadLine
                     Loop
                 End Using
             End If
+            RestoreCountryRegions = True
         Catch ex As Exception
-            ' Every read or format failure ends here with the same message. Nothing is rethrown,
-            ' so callers cannot tell a failed load from a successful one.
+            ' Every read or format failure ends here with the same message and returns False. A
+            ' partial list is emptied, so lookups go back to the built-in tables.
+            CountryRegionList.Clear()
             MessageBox.Show("The regions.db file could not be read." & Chr(13) & Chr(10), "Error reading regions.db file", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Function

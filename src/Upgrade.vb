@@ -22,6 +22,7 @@ Module Upgrade
                         Next
                         sr.Close()
                     End Using
+                    CheckForRegionUpdates = True
                 Catch
                     MessageBox.Show("The regions.db file could not be written" & vbNewLine & _
                     "to the common application data folder. " & vbNewLine & vbNewLine & _
@@ -105,9 +106,9 @@ Module Upgrade
                 If ss9000xFirmwareUpgrade Then
                     UpdateProgressBar(True, "Downloading Golf AP upgrade - please wait", 30,, True)
                     If InstallApp("ecaddie\", firmwareVersions(versionPtr).golf_filename) Then
-                        ss9000xFirmwareUpgrade = False
+                        InstallSS9000XFirmware = True
                     Else
-                        InstallSS9000XFirmware = False
+                        ss9000xFirmwareUpgrade = False
                     End If
                 End If
                 If ss9000xApUpgrade Then
@@ -151,6 +152,7 @@ Module Upgrade
                     InstallSS9000XFirmware = True
                 Else
                     InstallSS9000XFirmware = False
+                    ss9000xDemoApUpgrade = False
                 End If
             Else
                 ss9000xDemoApUpgrade = False
@@ -298,7 +300,8 @@ Module Upgrade
             End If
             curVersion = Mid(curVersion, VersionIdx + 1)
             firmwareVersion = Mid(firmwareVersion, firmwareIdx + 1)
-            If Val(curVersion) < Val(firmwareVersion) Then
+            ' Only the next part counts here, so 2.10 is not read as 2.1.
+            If Int(Val(curVersion)) < Int(Val(firmwareVersion)) Then
                 NewVersion = True
                 Exit For
             End If
