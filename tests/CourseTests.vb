@@ -204,7 +204,8 @@ Public Class CourseTests
                End Sub)
     End Sub
 
-    ' Retrieve, a par of 7 that CheckCourseDetails refuses, then the corrected course saved.
+    ' Retrieve, pars of 7, 2, a letter and a blank that CheckCourseDetails refuses, then the
+    ' corrected course saved.
     <Fact>
     Public Sub ManageCoursesSavesEditedDetailsToTheUnit()
         StartUnit("plain")
@@ -222,10 +223,12 @@ Public Class CourseTests
                        m.CourseCityTextBox.Text = "Mentone"
                        m.CourseTelephoneTextBox.Text = "0395550" & slot
                        m.CourseProTextBox.Text = "Pro " & slot
-                       m.OutParGridView.Rows(0).Cells("outPar").Value = "7"
-                       Ui.Shown.Clear()
-                       Click(m, "Ball1Label_Click")
-                       Assert.StartsWith("Course Details: You must complete or select fields marked in red.", Assert.Single(Ui.Shown))
+                       For Each bad In {"7", "2", "x", ""}
+                           m.OutParGridView.Rows(0).Cells("outPar").Value = bad
+                           Ui.Shown.Clear()
+                           Click(m, "Ball1Label_Click")
+                           Assert.StartsWith("Course Details: You must complete or select fields marked in red.", Assert.Single(Ui.Shown))
+                       Next
                        m.OutParGridView.Rows(0).Cells("outPar").Value = "5"
                        m.InParGridView.Rows(8).Cells("inPar").Value = "3"
                        Click(m, "Ball1Label_Click")
@@ -236,6 +239,37 @@ Public Class CourseTests
                    Assert.Equal({"Links 2", "2 Beach Rd, Mentone", "03955502", "Pro 2"}, {ssCourseData.name, ssCourseData.address, ssCourseData.telephone, ssCourseData.pro_name})
                    ' Kingston Heath's male pars 453443544345434354 with hole 1 a 5 and hole 18 a 3.
                    Assert.Equal("553443544345434353", MySql.ParArrayToString(ssCourseData.male_par))
+               End Sub)
+    End Sub
+
+    ' A C7001 of 100 slots, not a multiple of 40: its list is read 40 entries at a time up to
+    ' slot 100.
+    <Fact>
+    Public Sub CourseListOfAC7001ReadsEverySlotUpToItsCapacity()
+        StartUnit("../../tests/data/c7001")
+        Ui.Run(Sub()
+                   ReDim ssCourseList(1070)
+                   Assert.True(FindSSDevice())
+                   Assert.True(GetSelnevexDetails())
+                   Assert.Equal(C7001, ssUserDetails.model_id)
+                   Assert.True(GetCourseList())
+                   Assert.Equal(100, MaxNumberOfCourses)
+                   Assert.Equal("PENINSULA_NORTH", BinaryToString(ssCourseList(96).course_name, 0, 30))
+               End Sub)
+    End Sub
+
+    ' Closing the progress window cancels a read after its first packet: the read has failed.
+    <Fact>
+    Public Sub ACourseOrGameListReadCancelledPartWayFails()
+        StartUnit("plain")
+        Ui.Run(Sub()
+                   Assert.True(FindSSDevice())
+                   Assert.True(GetSelnevexDetails())
+                   SS_Connected = True
+                   CancelCommunications = True
+                   Assert.False(GetCourseData(1, 2))
+                   CancelCommunications = True
+                   Assert.False(GetGameList())
                End Sub)
     End Sub
 
@@ -264,17 +298,20 @@ Public Class CourseTests
         Assert.Equal("554453544445535455", MySql.ParArrayToString(info.Skip(123).Take(9).ToArray))
     End Sub
 
-    ' course_new's id goes into the course record big-endian, as LoadCourse writes it.
+    ' course_new's id goes into the course record big-endian, as LoadCourse writes it; the name is
+    ' stored as typed, "&" included, and a search finds the course by it.
     <Fact>
     Public Sub CourseSubmitStoresTheNewCourseIdBigEndian()
         StartServer("tests/data/registered.xml")
         Ui.Run(Sub()
                    ssUserDetails.decimal_serial_number = "122578490065"
-                   ssCourseData = New SelnevexDeclarations.CourseData With {.name = "PADDOCK", .info_version = {0, 1}, .course_id = {&HFF, 0, 0, 3}, _
+                   ssCourseData = New SelnevexDeclarations.CourseData With {.name = "BAT & BALL PADDOCK", .country = "9", .region = "8", .info_version = {0, 1}, .course_id = {&HFF, 0, 0, 3}, _
                        .course_data = New Byte(2687) {}, .male_par = New Byte(8) {}, .female_par = New Byte(8) {}, .stroke_index = New Byte(79) {}}
                    Assert.True(MySql.CourseSubmit(""))
                    Dim id As Integer = CInt(Text.RegularExpressions.Regex.Match(LogLine("vendorserver: course_new.php"), "CourseID=""(\d+)""").Groups(1).Value)
                    Assert.Equal({0, 0, id >> 8, id And &HFF}, ssCourseData.course_id.Select(Function(b) CInt(b)))
+                   Assert.True(MySql.GetDatabaseCourseList("9", "8", "3", "Bat & Ball"))
+                   Assert.Equal({"Bat & Ball Paddock"}, Names(Global.valvinor.My.MyProject.Forms.CourseDownloads.DatabaseGridView, "DatabaseCourseName"))
                End Sub)
     End Sub
 

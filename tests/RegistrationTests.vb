@@ -41,12 +41,14 @@ Public Class RegistrationTests
         Return unlocked
     End Function
 
-    ' Desktop's Registration, with UserDetails filled in and sent; returns whether Desktop unlocked.
-    Private Shared Function RegisterFromDesktop() As Boolean
+    ' Desktop's Registration, with UserDetails filled in (then changed as given) and sent; returns
+    ' whether Desktop unlocked.
+    Private Shared Function RegisterFromDesktop(Optional ByVal change As Action(Of UserDetails) = Nothing) As Boolean
         Ui.OnForm = Sub(f)
                         Dim u As UserDetails = TryCast(f, UserDetails)
                         If u IsNot Nothing AndAlso u.UserFirstName.Text = "" Then
                             Fill(u, "jane@mail.example")
+                            If change IsNot Nothing Then change(u)
                             Click(u.ActionButton)
                         End If
                     End Sub
@@ -68,6 +70,23 @@ Public Class RegistrationTests
                    Assert.True(GetSelnevexDetails())
                    Assert.Equal("Jane Doe", ssUserDetails.owners_name)
                    Assert.Equal("5 Fairway Court | . | Geelong", ssUserDetails.owners_address)
+                   Assert.Equal("0352223333", ssUserDetails.owners_telephone)
+               End Sub)
+    End Sub
+
+    ' Typed text reaches the server as typed, "&" included; the unit gets the owner fields cut to
+    ' its 30, 40 and 16 characters, so a long address leaves the telephone after it whole.
+    <Fact>
+    Public Sub RegistrationSendsTheFieldsAsTypedAndCutsThemToTheUnitsSizes()
+        StartUnit("plain")
+        StartServer()
+        Ui.Run(Sub()
+                   Assert.False(Connect())
+                   Assert.True(RegisterFromDesktop(Sub(u) u.UserStreet1.Text = "Cnr Bay & Beach Roads, Lower Fairway Estate"))
+                   Assert.True(IsRegistered())
+                   Assert.Equal("Cnr Bay & Beach Roads, Lower Fairway Estate | . | Geelong", mRegistrationDetails.user_address)
+                   Assert.True(GetSelnevexDetails())
+                   Assert.Equal("Cnr Bay & Beach Roads, Lower Fairway Est", ssUserDetails.owners_address)
                    Assert.Equal("0352223333", ssUserDetails.owners_telephone)
                End Sub)
     End Sub
@@ -160,11 +179,14 @@ Public Class RegistrationTests
                End Sub)
     End Sub
 
-    ' Billing answers unpaid until the test marks the order paid; then Validate renews.
-    <Fact>
-    Public Sub RenewSubscriptionGoesThroughOnlyForAPaidOrder()
-        StartUnit("plain")
-        Dim url As String = StartServer("tests/data/expired.xml")
+    ' Billing answers unpaid until the test marks the order paid; then Validate renews, and Desktop
+    ' unlocks all but Manage Games, which a Micro never has.
+    <Theory>
+    <InlineData("plain", "tests/data/expired.xml", True)>
+    <InlineData("micro", "tests/data/expired-micro.xml", False)>
+    Public Sub RenewSubscriptionGoesThroughOnlyForAPaidOrder(ByVal unit As String, ByVal registration As String, ByVal manageGames As Boolean)
+        StartUnit(unit)
+        Dim url As String = StartServer(registration)
         Ui.Run(Sub()
                    Assert.False(Connect())
                    Assert.True(mRegistrationDetails.expired)
@@ -187,7 +209,7 @@ Public Class RegistrationTests
                        web.UploadString(url & "test/mark_paid", "order_number=77001&email=alan@mail.example")
                    End Using
                    Forms.RenewDaldevanSubscription.tbxOrderNumber.Text = ""
-                   Assert.True(RunDesktop(Function(d) d.btnRegistration))
+                   Assert.Equal(manageGames, RunDesktop(Function(d) d.btnRegistration))
                    Assert.Contains(Ui.Shown, Function(s) s.StartsWith("Renew Subscription: Subscription renewed until "))
                    Assert.True(IsRegistered())
                End Sub)

@@ -81,6 +81,36 @@ Module StandIns
         Environment.SetEnvironmentVariable("VALVINOR_UNIT_PORT", port.ToString)
     End Sub
 
+    ' A slow serial line in place of the unit stand-in, listed as a unit with the given hardware id:
+    ' the n-th request it reads is answered with the parts of replies(n) (Latin-1 text), 300 ms
+    ' apart, as a unit's reply can arrive over several reads; then it hangs up. Returns the
+    ' requests it read.
+    Public Function StartSlowUnit(ByVal hwid As String, ByVal ParamArray replies()() As String) As List(Of Byte())
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim requests As New List(Of Byte())
+        Dim line As New Thread(Sub()
+                                   Using client As TcpClient = listener.AcceptTcpClient
+                                       Dim stream As NetworkStream = client.GetStream, buffer(4095) As Byte
+                                       For Each parts In replies
+                                           Dim count As Integer = stream.Read(buffer, 0, buffer.Length)
+                                           SyncLock requests : requests.Add(buffer.Take(count).ToArray) : End SyncLock
+                                           For Each part In parts
+                                               Dim bytes() As Byte = Text.Encoding.GetEncoding(28591).GetBytes(part)
+                                               stream.Write(bytes, 0, bytes.Length)
+                                               Thread.Sleep(300)
+                                           Next
+                                       Next
+                                   End Using
+                                   listener.Stop()
+                               End Sub)
+        line.IsBackground = True
+        line.Start()
+        Environment.SetEnvironmentVariable("VALVINOR_UNIT_HWID", hwid)
+        Environment.SetEnvironmentVariable("VALVINOR_UNIT_PORT", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString)
+        Return requests
+    End Function
+
     ' What CommsProgressBar_Load does before a job: connect, name the unit; returns whether it is
     ' registered.
     Public Function Connect() As Boolean
