@@ -18,7 +18,6 @@ Module FileIO
         Dim tempBuff(290) As Byte    'Initialises buffer that will store incoming data from port.
         Dim bytesWritten As Integer  'Bytes written to port
         Dim readBytesRead As Integer 'Bytes read from port 
-        Dim startTime As Double
 
         Dim lpNumberOfEvents As Integer
         Dim tries As Integer
@@ -28,8 +27,6 @@ Module FileIO
         ' runs on a thread-pool thread, not the calling thread.
         Dim serialTimer As New System.Timers.Timer()
         AddHandler serialTimer.Elapsed, AddressOf serialTimeOut
-
-        Dim instrResponded As Boolean = False
 
         tries = 0
         arrayPtr = 0
@@ -70,7 +67,6 @@ Module FileIO
             End If
 
             'write to the comm port
-            startTime = DateAndTime.Timer
             ' A failed write ends the whole call; it is not retried.
             If WriteFile(myRS232Handle, oBuffer, oLen, bytesWritten, rdOS) = 0 Then
                 serialTimer.Stop()
@@ -227,27 +223,19 @@ Module FileIO
     ''' writes straight into it.
     ''' </summary>
     Function OldSendReceivePacket(ByVal oBuffer() As Byte, ByVal oLen As Integer, ByRef iBuffer() As Byte, ByRef iReadChars As Integer) As Boolean
-        Dim m_IOMode As Mode, m_portStatus As Integer, rc As Integer
+        Dim rc As Integer
         Const timerResponseTmr As Integer = 12000 'Increased from 3000
-        Const timerGetPacketTmr As Integer = 12000  'Changed from 1500
         Const timerReqTmr As Integer = 4000      'Changed from 500
         Dim MAX_PACKET_SIZE As Integer = 290 'corresponds to expected response: 2(Len)+5(base hdr)+128(max data length)+2(crc)+2(Addr)+5(base hdr)+146(max data length)+2(crc)
         Dim bytesWritten As Integer
-        Dim lpNumberOfEvents As Integer
-        Dim hEventWrite, dwWaitResult, hEventread, bResult As Integer
-        Dim Res, Res2, bWriteDone, lpNumberOfBytesTransferred As Long
+        Dim dwWaitResult As Integer
+        Dim Res, Res2 As Long
         Dim rdOS As New OVERLAPPED, wrOS As New OVERLAPPED
         Dim bytesRead As Integer
-        Dim retStr, tmpStr As String, tempPtr As Integer
-        Dim SerialNumPos, cksumPos As Integer
-        Dim CalcCS As Integer, Check As Boolean
-        Dim arrayPtr As Integer, crcPtr As Integer
-        Dim b() As Byte
-        Dim s2 As String, a() As String
         Dim SendPacket, curSecAttr As SECURITY_ATTRIBUTES
         Dim OverlappedRes As Boolean = False
         Dim retVal As Integer
-        Dim dwEventMask, dwErrorCode, dwTemp, h As Integer
+        Dim dwErrorCode, dwTemp As Integer
 
         'clear existing errors
         retVal = ClearCommError(myRS232Handle, dwErrorCode, 0)
@@ -306,18 +294,16 @@ Module FileIO
     ''' hold at least that many bytes.
     ''' </summary>
     Function OldGetPacket(ByRef iBuf() As Byte, ByRef BytesRead As Integer) As Boolean
-        Dim rc As Integer, hEvent As Integer
+        Dim rc As Integer
         Dim rdOS As New OVERLAPPED
-        Dim Res, lpNumberOfBytesTransferred As Long
+        Dim Res As Long
         Const timerGetPacketTmr As Integer = 12000  ' This was 1500
 
         Dim MAX_PACKET_SIZE As Integer = 166 'corresponds to expected response: 2(Len)+5(base hdr)+128(max data length)+2(crc)+2(Addr)+5(base hdr)+146(max data length)+2(crc)
-        Dim dwWaitResult As Integer
         Dim curSecAttr As SECURITY_ATTRIBUTES
         Dim ReceiveResult As Boolean = False
 
         'create an event for read process
-        curSecAttr = curSecAttr
         rdOS.hEvent = CreateEvent(curSecAttr, 0, 0, vbNullString)
 
         'beginning to read data
@@ -349,7 +335,7 @@ Module FileIO
 
     ''' <summary>
     ''' Does nothing while myRS232Handle is 0. The baud rate is set first, then the line settings
-    ''' are built from Comm, then the timeouts are set.
+    ''' are built from a settings string, then the timeouts are set.
     ''' </summary>
     Function SetPortParameters(ByVal model As String) As Boolean   'Sets all required COMM Port Parameters
         Dim Success As Integer
@@ -358,9 +344,7 @@ Module FileIO
             Success = GetCommState(myRS232Handle, Port) 'Set GetCommState with  Buff as  argument
             Port.BaudRate = CBR_115200 'set baud rate in DCB
             Success = SetCommState(myRS232Handle, Port) 'set buffer information
-            Dim Comm As String ' string for building DCB structure
-            Comm = "parity=N data=8 stop=1 xon=off odsr=off octs=off dtr=on rts=on idsr=off"
-            Success = BuildCommDCB(Comm, Port) 'BuildCommDCB function fills DCB based on string
+            Success = BuildCommDCB("parity=N data=8 stop=1 xon=off odsr=off octs=off dtr=on rts=on idsr=off", Port) 'BuildCommDCB function fills DCB based on string
             Success = SetCommState(myRS232Handle, Port)
 
             Threading.Thread.Sleep(500)

@@ -49,8 +49,6 @@ Module MicroFunctions
     Public Function SetMicroCourse(ByRef CourseData() As Byte, ByRef mCourse() As Byte) As Boolean
 
 
-        Dim Course(2687) As Byte
-
         ' When the first course byte is &H80, the first &H1C60 bytes of mCourse are decrypted in
         ' place; otherwise mCourse is sent unchanged.
         If CourseData(0) = &H80 Then
@@ -203,9 +201,8 @@ Module MicroFunctions
         SelnevexDeclarations.ssUserDetails.sw_version(1) = 5
 
         If SendReceiveMicroPacket(MicroDeclarations.RDSN, MicroDeclarations.RDSN.Length, inBuffer, ptr) = True Then
-            Dim bytCrNewBuffer(), wordSerialNumber() As Byte
+            Dim bytCrNewBuffer() As Byte
             Dim CrPosition As Integer
-            ReDim wordSerialNumber(12)
 
             ' If no 0x0D is found, CrPosition ends at inBuffer.Length and the whole buffer is
             ' hashed. If 0x0D is at index 0, the hashed array is empty.
@@ -219,8 +216,7 @@ Module MicroFunctions
             Array.Copy(inBuffer, bytCrNewBuffer, CrPosition)
 
             Dim sha As New SHA1CryptoServiceProvider
-            Dim mytext() As Byte = bytCrNewBuffer
-            Dim HashValue() As Byte = sha.ComputeHash(mytext)
+            Dim HashValue() As Byte = sha.ComputeHash(bytCrNewBuffer)
 
             SelnevexDeclarations.ssUserDetails.decimal_serial_number = GetDecimalSerialNumber(HashValue, 10, 10) 'gps_sn
 
@@ -233,12 +229,10 @@ Module MicroFunctions
     End Function
 
     Public Function GetMicroSerialNumber(ByRef SerialNumber() As Byte, ByVal ptr As Integer, ByVal length As Integer) As String
-        Dim Value As String
         GetMicroSerialNumber = ""
         For i As Integer = ptr To ptr + length - 1
             ' One character per byte; bytes above 127 map through the current ANSI code page.
-            Value = Chr(SerialNumber(i))
-            GetMicroSerialNumber &= Value
+            GetMicroSerialNumber &= Chr(SerialNumber(i))
         Next
         Return GetMicroSerialNumber
     End Function
@@ -274,7 +268,6 @@ Module MicroFunctions
         Dim BufferSize As Integer = 2000
         Dim iBuffer(BufferSize) As Byte, i As Integer
         Dim bytesWritten As Integer
-        Dim TerminateFunction As Boolean = False
         Dim True_or_False As Boolean = False
         Dim xCount As Integer = 0
 
@@ -365,15 +358,13 @@ Module MicroFunctions
     Public Function SendReceiveXmodemPacket(ByVal oBuffer() As Byte, ByVal oLen As Integer, ByRef inBuffer() As Byte, ByRef arrayPtr As Integer) As Boolean
 
         Dim BytesRead, TrueCount As Integer
-        Dim crPosn, ecb As Integer
+        Dim ecb As Integer
         Dim BufferSize As Integer = 290
         Dim iBuffer(500) As Byte, i As Integer
         Dim bytesWritten As Integer
-        Dim TerminateFunction As Boolean = False
         Dim True_or_False As Boolean = False
         Dim xCount As Integer = 0
 
-        crPosn = 0    'start of buffer
         arrayPtr = 0    'ptr to outgoing buffer
         BytesRead = -1  'no bytes in buffer
 

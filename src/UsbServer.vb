@@ -174,8 +174,6 @@ Module UsbServer
         Dim SectionSize As Integer
         Dim X As Integer
         Dim GUIDString As New System.Text.StringBuilder("Ports")
-        Dim Port As Integer
-        Dim Path As String
         Dim DeviceBuffer As APIDeclarations.SP_DEVINFO_DATA
         Dim DeviceInfo, Found As Boolean
         Dim PortFound As Boolean
@@ -187,8 +185,6 @@ Module UsbServer
         mobile = "vid_1e6c&pid_0020"
         micro = "vid_067b&pid_2303"
         Dim myGuidString4 As String
-        Port = 0
-        Path = ""
         Try
             'find the port number that has vender id of 1267(microGolf ss), XAP (new), Remote logger, or old sigma
             DeviceInfo = APIDeclarations.SetupDiClassGuidsFromName(GUIDString, Nothing, 0, GuidCount)
@@ -283,7 +279,6 @@ Module UsbServer
 
 
         Dim strError As String
-        Dim strMessage As String
 
         Try
 
@@ -291,9 +286,7 @@ Module UsbServer
                        "Module: " & moduleName & vbCrLf & _
                        "Method: " & e.TargetSite?.Name
 
-            strMessage = "Unexpected Exception"
-
-            MessageBox.Show(strError, strMessage, MessageBoxButtons.OK)
+            MessageBox.Show(strError, "Unexpected Exception", MessageBoxButtons.OK)
 
 
         Finally
