@@ -651,7 +651,7 @@ Module FileIO
             ptr = ptr + 1
         End While
         crc_accum = crc_accum And &HFFFF
-        Return CType(crc_accum, UInt16)
+        Return crc_accum
 
     End Function
 
