@@ -6,9 +6,8 @@ Module MicroFunctions
 
     Public Function DeleteMicroCourse(ByVal SlotNumber As Integer) As Boolean
 
-        ' This local CRDC only receives the reply; the command template is MicroDeclarations.CRDC.
-        ' The template must fit in the 101 bytes of CRDCString.
-        Dim CRDC(512) As Byte
+        ' The command template is MicroDeclarations.CRDC; it must fit in the 101 bytes of CRDCString.
+        Dim inBuffer(512) As Byte
         Dim CRDCString(100) As Byte
 
         Dim x, InPtr As Integer
@@ -33,7 +32,7 @@ Module MicroFunctions
         Next
 
         UpdateProgressBar(True, "", 0, False, False)
-        If SendReceiveMicroPacket(CRDCString, CRDCString.Length, CRDC, InPtr) = True Then
+        If SendReceiveMicroPacket(CRDCString, CRDCString.Length, inBuffer, InPtr) = True Then
             UpdateProgressBar(True, "", 0, False, False)
             DeleteMicroCourse = True
         End If
@@ -253,7 +252,7 @@ Module MicroFunctions
 
         DisconnectMicro = SendReceiveMicroPacket(MicroDeclarations.FDIS, MicroDeclarations.FDIS.Length, inBuffer, inptr)
 
-        Return DisConnectMicro
+        Return DisconnectMicro
     End Function
 
     ''' <summary>
@@ -263,19 +262,19 @@ Module MicroFunctions
     ''' </summary>
     Public Function SendReceiveMicroPacket(ByVal oBuffer() As Byte, ByVal oLen As Integer, ByRef inBuffer() As Byte, ByRef arrayPtr As Integer) As Boolean
 
-        Dim BytesRead, TrueCount As Integer
+        Dim BytesRead, readCount As Integer
         Dim crPosn, ecb As Integer
         Dim BufferSize As Integer = 2000
         Dim iBuffer(BufferSize) As Byte, i As Integer
         Dim bytesWritten As Integer
-        Dim True_or_False As Boolean = False
+        Dim replyComplete As Boolean = False
         Dim xCount As Integer = 0
 
         BytesRead = -1  'no bytes in buffer
 
         Dim myOverLap As New OVERLAPPED 'need this to make the winapi call
 
-        While Not True_or_False And xCount < 3
+        While Not replyComplete And xCount < 3
 
             ' Every send starts the reply afresh, so bytes of an earlier, incomplete reply are
             ' dropped.
@@ -290,17 +289,17 @@ Module MicroFunctions
             ' Gives the unit time to start replying before polling begins.
             Threading.Thread.Sleep(200)
 
-            TrueCount = 0
+            readCount = 0
 
-            While Not True_or_False And TrueCount < 100
+            While Not replyComplete And readCount < 100
 
                 BytesRead = 0
 
-                While BytesRead = 0 And TrueCount < 100
+                While BytesRead = 0 And readCount < 100
                     If ReadFile(myRS232Handle, iBuffer, BufferSize, BytesRead, myOverLap) = 0 Then Return False
                     ' Keeps the form responsive while the read loop polls.
                     Application.DoEvents()
-                    TrueCount += 1
+                    readCount += 1
                 End While
 
                 ' Clamps the count to the space left in inBuffer so Array.Copy cannot run past its
@@ -320,7 +319,7 @@ Module MicroFunctions
                             For i = 0 To inBuffer.Length
                                 If crPosn >= arrayPtr Then Exit For
                                 If inBuffer(crPosn) = 0 Then
-                                    True_or_False = True
+                                    replyComplete = True
                                     Exit For
                                 End If
                                 crPosn += 21
@@ -330,14 +329,14 @@ Module MicroFunctions
                         ' Look for MCRN for smodel
                         For i = 0 To arrayPtr - 1
                             If inBuffer(i) = &HD Then
-                                True_or_False = True ' =  mcr found at pos crPosn
+                                replyComplete = True ' =  mcr found at pos crPosn
                                 Exit For
                             End If
                         Next
                     Else
                         For i = 0 To arrayPtr - 1
                             If inBuffer(i) = &HD Then
-                                True_or_False = True
+                                replyComplete = True
                             End If
                         Next
                     End If
@@ -349,7 +348,7 @@ Module MicroFunctions
             Application.DoEvents()
         End While
 
-        If True_or_False Then Return True
+        If replyComplete Then Return True
         Return False
 
     End Function
@@ -357,12 +356,12 @@ Module MicroFunctions
 
     Public Function SendReceiveXmodemPacket(ByVal oBuffer() As Byte, ByVal oLen As Integer, ByRef inBuffer() As Byte, ByRef arrayPtr As Integer) As Boolean
 
-        Dim BytesRead, TrueCount As Integer
+        Dim BytesRead, readCount As Integer
         Dim ecb As Integer
         Dim BufferSize As Integer = 290
         Dim iBuffer(500) As Byte, i As Integer
         Dim bytesWritten As Integer
-        Dim True_or_False As Boolean = False
+        Dim replyComplete As Boolean = False
         Dim xCount As Integer = 0
 
         arrayPtr = 0    'ptr to outgoing buffer
@@ -373,23 +372,23 @@ Module MicroFunctions
         Dim myOverLap As New OVERLAPPED 'need this to make the winapi call
 
         ' Up to three sends, each followed by up to 50 reads before the packet is sent again.
-        While Not True_or_False And xCount < 3
+        While Not replyComplete And xCount < 3
 
             If ClearCommError(myRS232Handle, ecb, 0) = False Then Return False
             ' Drops leftover input so an earlier reply is not taken as the answer to this packet.
             If PurgeComm(myRS232Handle, PURGE_TXCLEAR Or PURGE_RXCLEAR) = False Then Return False
             If WriteFile(myRS232Handle, oBuffer, oLen, bytesWritten, myOverLap) = 0 Then Return False
 
-            TrueCount = 0
+            readCount = 0
 
-            While Not True_or_False And TrueCount < 50
+            While Not replyComplete And readCount < 50
 
                 BytesRead = 0
 
-                While BytesRead = 0 And TrueCount < 50
+                While BytesRead = 0 And readCount < 50
                     If ReadFile(myRS232Handle, iBuffer, BufferSize, BytesRead, myOverLap) = 0 Then Return False
                     Application.DoEvents()
-                    TrueCount += 1
+                    readCount += 1
                 End While
 
                 If BytesRead > inBuffer.Length - arrayPtr Then BytesRead = inBuffer.Length - arrayPtr
@@ -402,7 +401,7 @@ Module MicroFunctions
                     For i = 0 To arrayPtr - 1
                         ' Any 0x43 or 0x06 byte anywhere in the received data counts as success;
                         ' the scan starts at index 0, not at the newest bytes.
-                        If inBuffer(i) = &H43 Or inBuffer(i) = &H6 Then True_or_False = True
+                        If inBuffer(i) = &H43 Or inBuffer(i) = &H6 Then replyComplete = True
                     Next
 
                 End If
@@ -412,7 +411,7 @@ Module MicroFunctions
             Application.DoEvents()
         End While
 
-        If True_or_False Then Return True
+        If replyComplete Then Return True
 
         Return False
 

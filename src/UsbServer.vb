@@ -19,14 +19,14 @@ Module UsbServer
         Dim X As Integer
         Dim DeviceIndex As Integer
         Dim Start As Integer
-        Dim GUIDString As New System.Text.StringBuilder("Ports")
+        Dim ClassName As New System.Text.StringBuilder("Ports")
         Dim Port As Integer
         Dim Path As String
         Dim DeviceBuffer As APIDeclarations.SP_DEVINFO_DATA
         Dim DeviceInfo As Boolean
         Dim sec As FileIODeclarations.SECURITY_ATTRIBUTES
         Dim silabs, rdm, rdmDef, rdm2, mobile, microVid As String
-        Dim Finished As Boolean
+        Dim moreDevices As Boolean
 
         silabs = "vid_10c4&pid_8124"
         rdmDef = "vid_1e6c&pid_0010"
@@ -48,23 +48,23 @@ Module UsbServer
             End If
 
             'find the port number that has vender id of 1267(microGolf ss), XAP (new), Remote logger, old sigma, or prolific 2303(FTDI)
-            DeviceInfo = APIDeclarations.SetupDiClassGuidsFromName(GUIDString, Nothing, 0, GuidCount)
+            DeviceInfo = APIDeclarations.SetupDiClassGuidsFromName(ClassName, Nothing, 0, GuidCount)
             ' The first call only reports the number of class GUIDs into GuidCount. The array is
             ' sized to that count before the second call fills it.
             ReDim ClassGuid(GuidCount - 1)
-            If APIDeclarations.SetupDiClassGuidsFromName(GUIDString, ClassGuid(0), GuidCount, GuidCount) Then
+            If APIDeclarations.SetupDiClassGuidsFromName(ClassName, ClassGuid(0), GuidCount, GuidCount) Then
                 DeviceInfoSet = APIDeclarations.SetupDiGetClassDevs(ClassGuid(0), Nothing, 0, APIDeclarations.DIGCF_PRESENT)
-                Finished = True
+                moreDevices = True
                 DeviceIndex = 0
-                Dim myGuidString4 As String
-                ' Finished stays True until SetupDiEnumDeviceInfo returns False, which happens
+                Dim hardwareIds As String
+                ' moreDevices stays True until SetupDiEnumDeviceInfo returns False, which happens
                 ' once DeviceIndex passes the last present port.
-                While Finished
+                While moreDevices
                     DeviceBuffer.cbSize = Marshal.SizeOf(DeviceBuffer)
-                    Finished = APIDeclarations.SetupDiEnumDeviceInfo(DeviceInfoSet, DeviceIndex, DeviceBuffer)
+                    moreDevices = APIDeclarations.SetupDiEnumDeviceInfo(DeviceInfoSet, DeviceIndex, DeviceBuffer)
                     ' Keeps the form responsive while ports are enumerated.
                     Application.DoEvents()
-                    If Finished Then
+                    If moreDevices Then
                         ' Two-pass read. The first call only returns the needed byte count in
                         ' SectionSize, and the second call fills a buffer of that size.
                         DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_HARDWAREID, 0&, Nothing, 0&, SectionSize)
@@ -72,10 +72,10 @@ Module UsbServer
                         DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_HARDWAREID, 0&, PropValueBuffer, SectionSize, SectionSize)
                         ' The hardware ID buffer can hold several NUL-separated IDs. InStr
                         ' searches the whole decoded buffer, so a match in any of them counts.
-                        myGuidString4 = LCase(System.Text.Encoding.ASCII.GetString(PropValueBuffer, 0, SectionSize))
+                        hardwareIds = LCase(System.Text.Encoding.ASCII.GetString(PropValueBuffer, 0, SectionSize))
 
-                        If InStr(myGuidString4, silabs, CompareMethod.Text) > 0 Or InStr(myGuidString4, rdmDef, CompareMethod.Text) > 0 Or InStr(myGuidString4, rdm, CompareMethod.Text) > 0 Or InStr(myGuidString4, rdm2, CompareMethod.Text) > 0 Or _
-                          InStr(myGuidString4, mobile, CompareMethod.Text) > 0 Or InStr(myGuidString4, microVid, CompareMethod.Text) > 0 Then
+                        If InStr(hardwareIds, silabs, CompareMethod.Text) > 0 Or InStr(hardwareIds, rdmDef, CompareMethod.Text) > 0 Or InStr(hardwareIds, rdm, CompareMethod.Text) > 0 Or InStr(hardwareIds, rdm2, CompareMethod.Text) > 0 Or _
+                          InStr(hardwareIds, mobile, CompareMethod.Text) > 0 Or InStr(hardwareIds, microVid, CompareMethod.Text) > 0 Then
 
                             'Now after finding out the correct driver loader, we can get the information of the COM_Port.
 
@@ -112,19 +112,19 @@ Module UsbServer
                                 End If
                                 ' Only the rdmDef ID gets v4. Every other matched ID, including
                                 ' rdm and rdm2, gets v3.
-                                If InStr(myGuidString4, rdmDef, CompareMethod.Text) > 0 Then
+                                If InStr(hardwareIds, rdmDef, CompareMethod.Text) > 0 Then
                                     SetPortParameters(v4)
                                 Else
                                     SetPortParameters(v3)
                                 End If
                                 ' Remote and Micro are set on every open, so they always describe
                                 ' the device opened last.
-                                If InStr(myGuidString4, rdm2, CompareMethod.Text) > 0 Then
+                                If InStr(hardwareIds, rdm2, CompareMethod.Text) > 0 Then
                                     Remote = True
                                 Else
                                     Remote = False
                                 End If
-                                If InStr(myGuidString4, microVid, CompareMethod.Text) > 0 Then
+                                If InStr(hardwareIds, microVid, CompareMethod.Text) > 0 Then
                                     Micro = True
                                 Else
                                     Micro = False
@@ -173,23 +173,23 @@ Module UsbServer
         Dim GuidCount As Integer = 0
         Dim SectionSize As Integer
         Dim X As Integer
-        Dim GUIDString As New System.Text.StringBuilder("Ports")
+        Dim ClassName As New System.Text.StringBuilder("Ports")
         Dim DeviceBuffer As APIDeclarations.SP_DEVINFO_DATA
         Dim DeviceInfo, Found As Boolean
         Dim PortFound As Boolean
-        Dim silabs, rdmDef, rdm, rdm2, mobile, micro As String
+        Dim silabs, rdmDef, rdm, rdm2, mobile, microVid As String
         silabs = "vid_10c4&pid_8124"
         rdmDef = "vid_1e6c&pid_0010"
         rdm = "vid_1e6c&pid_0011"
         rdm2 = "vid_1e6c&pid_0030"
         mobile = "vid_1e6c&pid_0020"
-        micro = "vid_067b&pid_2303"
-        Dim myGuidString4 As String
+        microVid = "vid_067b&pid_2303"
+        Dim hardwareIds As String
         Try
             'find the port number that has vender id of 1267(microGolf ss), XAP (new), Remote logger, or old sigma
-            DeviceInfo = APIDeclarations.SetupDiClassGuidsFromName(GUIDString, Nothing, 0, GuidCount)
+            DeviceInfo = APIDeclarations.SetupDiClassGuidsFromName(ClassName, Nothing, 0, GuidCount)
             ReDim ClassGuid(GuidCount - 1)
-            If APIDeclarations.SetupDiClassGuidsFromName(GUIDString, ClassGuid(0), GuidCount, GuidCount) Then
+            If APIDeclarations.SetupDiClassGuidsFromName(ClassName, ClassGuid(0), GuidCount, GuidCount) Then
                 DeviceInfoSet = APIDeclarations.SetupDiGetClassDevs(ClassGuid(0), Nothing, 0, APIDeclarations.DIGCF_PRESENT)
                 Found = True
                 X = 0
@@ -200,14 +200,14 @@ Module UsbServer
                         DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_HARDWAREID, 0&, Nothing, 0&, SectionSize)
                         ReDim PropValueBuffer(0 To SectionSize)
                         DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_HARDWAREID, 0&, PropValueBuffer, SectionSize, SectionSize)
-                        myGuidString4 = LCase(System.Text.Encoding.ASCII.GetString(PropValueBuffer, 0, SectionSize))
+                        hardwareIds = LCase(System.Text.Encoding.ASCII.GetString(PropValueBuffer, 0, SectionSize))
 
-                        If InStr(myGuidString4, silabs, CompareMethod.Text) > 0 Or _
-                            InStr(myGuidString4, rdmDef, CompareMethod.Text) > 0 Or _
-                            InStr(myGuidString4, rdm, CompareMethod.Text) > 0 Or _
-                            InStr(myGuidString4, rdm2, CompareMethod.Text) > 0 Or _
-                            InStr(myGuidString4, mobile, CompareMethod.Text) > 0 Or _
-                            InStr(myGuidString4, micro, CompareMethod.Text) > 0 Then
+                        If InStr(hardwareIds, silabs, CompareMethod.Text) > 0 Or _
+                            InStr(hardwareIds, rdmDef, CompareMethod.Text) > 0 Or _
+                            InStr(hardwareIds, rdm, CompareMethod.Text) > 0 Or _
+                            InStr(hardwareIds, rdm2, CompareMethod.Text) > 0 Or _
+                            InStr(hardwareIds, mobile, CompareMethod.Text) > 0 Or _
+                            InStr(hardwareIds, microVid, CompareMethod.Text) > 0 Then
                             PortFound = True
                             Exit While
                         Else
