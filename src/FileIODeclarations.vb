@@ -6,7 +6,7 @@ Module FileIODeclarations
     ''' Milliseconds for the reply timer in SendReceivePacket, which puts it back to PORT_TIMEOUT
     ''' after every call. It starts equal to PORT_TIMEOUT.
     ''' </summary>
-    Public CommsPortTimeOut As Integer = 1400
+    Public CommsPortTimeOut As Integer = PORT_TIMEOUT
     Public Const FILE_FLAG_OVERLAPPED = &H40000000
 
 

@@ -79,9 +79,9 @@ Module UsbServer
 
                             'Now after finding out the correct driver loader, we can get the information of the COM_Port.
 
-                            DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, 12, 0&, Nothing, 0&, SectionSize)
+                            DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_FRIENDLYNAME, 0&, Nothing, 0&, SectionSize)
                             ReDim PropValueBuffer(0 To SectionSize - 1)
-                            DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, 12, 0&, PropValueBuffer, SectionSize, SectionSize)
+                            DeviceInfo = APIDeclarations.SetupDiGetDeviceRegistryProperty(DeviceInfoSet, DeviceBuffer, APIDeclarations.SPDRP_FRIENDLYNAME, 0&, PropValueBuffer, SectionSize, SectionSize)
 
                             Start = 0
                             Path = ""

@@ -250,9 +250,7 @@ Module SystemFunctions
             ' stored error code.
             ErrorCode = Runtime.InteropServices.Marshal.GetLastWin32Error
 
-            ' &H1000 = FORMAT_MESSAGE_FROM_SYSTEM
-
-            CharCount = DebuggingDeclarations.FormatMessage(&H1000, 0, ErrorCode, 0, LastError, 128, 0)
+            CharCount = DebuggingDeclarations.FormatMessage(DebuggingDeclarations.FORMAT_MESSAGE_FROM_SYSTEM, 0, ErrorCode, 0, LastError, 128, 0)
             ' System messages end in CR LF, so those two characters are cut; with CharCount 43 the
             ' characters at 41 and 42 go. A count of 2 or less leaves the text as it is.
             If CharCount > 2 Then LastError = LastError.Remove(CharCount - 2, 2)
