@@ -17,7 +17,6 @@ Module selnevexFunctions
         Dim userDetailsCommand(9) As Byte
         Dim CommandString As String
         Dim packetRead() As Byte
-        Dim packetType As Integer
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim ptr As Integer
@@ -167,10 +166,9 @@ Module selnevexFunctions
         ReDim selnevexDetails.boot_loader_version(3)
         ReDim selnevexDetails.model_id(1)
 
-        Dim byteSource As Byte() = System.Text.Encoding.ASCII.GetBytes(SS9000xSerialNumber)
         Dim sha1Obj As System.Security.Cryptography.SHA1CryptoServiceProvider = New System.Security.Cryptography.SHA1CryptoServiceProvider()
 
-        hash = sha1Obj.ComputeHash(byteSource)
+        hash = sha1Obj.ComputeHash(System.Text.Encoding.ASCII.GetBytes(SS9000xSerialNumber))
 
         ssUserDetails.decimal_serial_number = GetDecimalSerialNumber(hash, 10, 10)
 
@@ -246,7 +244,6 @@ Module selnevexFunctions
         Dim userDetailsCommand(11) As Byte
         Dim CommandString As String
         Dim packetRead() As Byte
-        Dim packetType As Integer
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim ptr As Integer
@@ -461,7 +458,6 @@ Module selnevexFunctions
         Dim userDetailsCommand(11) As Byte
         Dim CommandString As String
         Dim packetRead() As Byte
-        Dim packetType As Integer
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim ptr As Integer
@@ -692,9 +688,8 @@ Module selnevexFunctions
 
         Dim bytesRead As Integer
         Dim crc As UInt16
-        Dim slotStart As Integer
         Dim packetRead(), mailboxData() As Byte
-        Dim pktIndx, packetType, maxLoop, endLoop As Byte
+        Dim pktIndx, maxLoop As Byte
         Dim mailboxPtr As Integer
         Dim ptr As Integer
         Dim ptr2 As Integer
@@ -766,15 +761,12 @@ Module selnevexFunctions
 
     Function GetShortCourseList() As Boolean
 
-        Dim reply As Integer
-
         Dim maxLoop As Byte
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim index As Byte
         Dim Success As Boolean
         Dim packetRead(), mailboxData() As Byte
-        Dim packetId2 As Byte
         Dim slotStart As Integer
         Dim i As Integer
         Dim j As Integer
@@ -925,15 +917,13 @@ Module selnevexFunctions
     ''' </summary>
     Function GetGameList() As Boolean
 
-        Dim reply As Integer
-
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim j As Integer
         Dim Success As Boolean
         Dim slotStart As Integer
         Dim packetRead(), mailboxData() As Byte
-        Dim index, packetId2 As Byte
+        Dim index As Byte
         Dim mailboxPtr As Integer
         Dim gamesCommand() As Byte = {8, 0, 2, 7, 0, 1, 0, 1, 0, 0}
 
@@ -1015,14 +1005,11 @@ Module selnevexFunctions
     ''' </summary>
     Function GetGame(GameSlot As Byte, Version As Byte) As Boolean
 
-        Dim reply As Integer
-
         Dim bytesRead As Integer
         Dim crc As UInt16
         Dim Success As Boolean
         Dim j As Integer
         Dim packetRead() As Byte
-        Dim timeout As Integer
         Dim mailboxPtr As Integer
         Dim LoopCounter As Integer
 
@@ -1261,7 +1248,6 @@ Module selnevexFunctions
     Function SetSelnevexCourse(ByRef CourseData() As Byte) As Boolean
 
         Dim crc As UInt16
-        Dim length As Integer
         Dim ptr As Integer
         Dim bytesRead As Integer
         Dim maxPacketSize As Integer = 290
@@ -1269,7 +1255,6 @@ Module selnevexFunctions
         Dim userDetailsCommand(maxPacketSize) As Byte
         Dim packetRead() As Byte
         Dim dataSize As Integer
-        Dim progressCount As Integer
         Dim packetCount As Integer
         Dim totalPackets As Integer
         Dim extraBytes As Integer
@@ -1319,7 +1304,6 @@ Module selnevexFunctions
             ' Send the message
             Call FileIO.SendReceivePacket(userDetailsCommand, maxPacketSize, packetRead, bytesRead)
             packetCount = packetCount + 1
-            progressCount = progressCount + 1
 
             Call selnevexFunctions.UpdateProgressBar()
             System.Windows.Forms.Application.DoEvents()
@@ -1549,16 +1533,13 @@ Module selnevexFunctions
     Function LoadCourse(ByVal CourseID As String) As Boolean
 
         Dim progressString As String
-        Dim member As String
         Dim courseData(2819) As Byte
         Dim StrokeIndexData(79) As Byte
-        Dim courseReturn As String
         Dim SlotNumber As Integer
         Dim List As Boolean
         Dim Success As Boolean
         Dim blobData(7263) As Byte
         Dim HasStrokeIndex As Boolean
-        Dim ErrorMsg As String
 
         List = False
         Success = False
@@ -1609,8 +1590,7 @@ Module selnevexFunctions
                 progressString = ""
                 Array.Clear(courseData, 0, courseData.Length)
                 Call selnevexFunctions.UpdateProgressBar(True, "Retrieving course from database")
-                member = "course.php?"
-                If MySql.GetMySqlData(member, "CourseID=" & Val(CourseID) & "&SSID=" & ssUserDetails.decimal_serial_number & "&Micro=" & Micro & "&ModelID=" & ssUserDetails.model_id, progressString) Then
+                If MySql.GetMySqlData("course.php?", "CourseID=" & Val(CourseID) & "&SSID=" & ssUserDetails.decimal_serial_number & "&Micro=" & Micro & "&ModelID=" & ssUserDetails.model_id, progressString) Then
                     HasStrokeIndex = False
                     If MySql.CourseDetail(progressString, courseData, StrokeIndexData, HasStrokeIndex, blobData) Then
 
@@ -1627,8 +1607,8 @@ Module selnevexFunctions
                             ' chosen slot at bytes 2-3 and the requested id at bytes 4-7,
                             ' big-endian. Val returns 0 for non-numeric text, and CInt throws
                             ' beyond the Int32 range.
-                            courseData(3) = (CInt(Val(SlotNumber)) >> 0) And &HFF
-                            courseData(2) = (CInt(Val(SlotNumber)) >> 8) And &HFF
+                            courseData(3) = (SlotNumber >> 0) And &HFF
+                            courseData(2) = (SlotNumber >> 8) And &HFF
                             courseData(7) = (CInt(Val(CourseID)) >> 0) And &HFF
                             courseData(6) = (CInt(Val(CourseID)) >> 8) And &HFF
                             courseData(5) = (CInt(Val(CourseID)) >> 16) And &HFF
@@ -1681,7 +1661,6 @@ Module selnevexFunctions
     Public Function DownloadSelnevexFirmware(ByRef ssFirmware As Byte(), arraySize As Integer) As Boolean
 
         Dim crc As UInt16
-        Dim length As Integer
         Dim ptr As Integer
         Dim bytesRead As Integer
         ' Full packets are 8 + 1013 + 2 = 1023 bytes. The first packet starts its data with the 2
@@ -1691,8 +1670,6 @@ Module selnevexFunctions
         Dim mailboxDataSize As Integer = maxPacketSize - 10 ' returns two blank packets if data is used the whole packet
         Dim userDetailsCommand(maxPacketSize) As Byte
         Dim packetRead() As Byte
-        Dim success As Boolean
-        Dim dataSize As Integer
         Dim progressCount As Integer
         Dim packetCount As Integer
         Dim totalPackets As Integer
@@ -1891,7 +1868,6 @@ Module selnevexFunctions
     Public Function DownloadBinaryImage(ByRef ssFirmware As Byte(), arraySize As Integer, binaryType As Integer, rebootType As Byte) As Boolean
 
         Dim crc As UInt16
-        Dim length As Integer
         Dim ptr As Integer
         Dim bytesRead As Integer
         ' Full packets are 8 + 270 + 2 = 280 bytes. The first packet starts its data with 0, 2, a
@@ -1902,8 +1878,6 @@ Module selnevexFunctions
         Dim mailboxDataSize As Integer = maxPacketSize - 10 ' returns two blank packets if data is used the whole packet
         Dim userDetailsCommand(maxPacketSize) As Byte
         Dim packetRead() As Byte
-        Dim success As Boolean
-        Dim dataSize As Integer
         Dim progressCount As Integer
         Dim packetCount As Integer
         Dim totalPackets As Integer
@@ -2118,7 +2092,6 @@ Module selnevexFunctions
         Dim byteResult(Len(str) / 2 - 1) As Byte
         Dim byteIndex As Integer
         Dim strIndex As Integer
-        Dim strValue As String
 
         Array.Clear(byteResult, 0, byteResult.Length)
         byteIndex = 0
@@ -2158,7 +2131,6 @@ Module selnevexFunctions
     ''' </summary>
     Function GetFreeSlotNumber() As Int16
 
-        Dim sBuffer() As Byte
         Dim i As Integer
 
         GetFreeSlotNumber = 0
