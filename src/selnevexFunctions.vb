@@ -15,7 +15,7 @@ Module selnevexFunctions
     Function GetSelnevexDetails() As Boolean
 
         Dim userDetailsCommand(9) As Byte
-        Dim CommandString As String
+        Dim hwId As String
         Dim packetRead() As Byte
         Dim bytesRead As Integer
         Dim crc As UInt16
@@ -75,13 +75,13 @@ Module selnevexFunctions
             ' Builds hw_id as "H" followed by hw_version bytes 2, 3, 0 and 1, each offset by ASCII
             ' '0'. For hw_version {0,1,0,4} the result is "H0401". A byte above 9 gives a
             ' non-digit character and falls into Case Else.
-            CommandString = "H"
+            hwId = "H"
             For ptr = 3 To 1 Step -2
-                CommandString = CommandString + Chr(ssUserDetails.hw_version(ptr - 1) + &H30)
-                CommandString = CommandString + Chr(ssUserDetails.hw_version(ptr) + &H30)
+                hwId = hwId + Chr(ssUserDetails.hw_version(ptr - 1) + &H30)
+                hwId = hwId + Chr(ssUserDetails.hw_version(ptr) + &H30)
             Next
 
-            Select Case CommandString
+            Select Case hwId
 
                 Case H1010
                     ssUserDetails.model_id = C1010
@@ -112,7 +112,7 @@ Module selnevexFunctions
             ' 2.
             Array.Copy(packetRead, 2, selnevexDetails.sw_version, 0, 4)
             Array.Copy(packetRead, 6, selnevexDetails.hw_version, 0, 4)
-            selnevexDetails.hw_id = CommandString
+            selnevexDetails.hw_id = hwId
             selnevexDetails.upgrade_command = 0
             ' Image type 2 matches the Case 2 branch of GetRemoteBinaryVersion, which writes into
             ' selnevexDetails.sw_version.
@@ -242,7 +242,7 @@ Module selnevexFunctions
     Function GetRemoteDetails() As Boolean
 
         Dim userDetailsCommand(11) As Byte
-        Dim CommandString As String
+        Dim hwId As String
         Dim packetRead() As Byte
         Dim bytesRead As Integer
         Dim crc As UInt16
@@ -274,13 +274,13 @@ Module selnevexFunctions
             Array.Copy(packetRead, 12, RemoteDetails.hw_version, 0, 4)
             Array.Copy(packetRead, 16, RemoteDetails.boot_loader_version, 0, 4)
             RemoteDetails.decimal_serial_number = GetDecimalSerialNumber(packetRead, 2, 4)
-            CommandString = "H"
+            hwId = "H"
             For ptr = 3 To 1 Step -2
-                CommandString = CommandString + Chr(RemoteDetails.hw_version(ptr - 1) + &H30)
-                CommandString = CommandString + Chr(RemoteDetails.hw_version(ptr) + &H30)
+                hwId = hwId + Chr(RemoteDetails.hw_version(ptr - 1) + &H30)
+                hwId = hwId + Chr(RemoteDetails.hw_version(ptr) + &H30)
             Next
 
-            RemoteDetails.hw_id = CommandString
+            RemoteDetails.hw_id = hwId
             RemoteDetails.upgrade_command = 3
             RemoteDetails.binary_image_type = 3
 
@@ -456,7 +456,7 @@ Module selnevexFunctions
     Function GetBuggyDetails() As Boolean
 
         Dim userDetailsCommand(11) As Byte
-        Dim CommandString As String
+        Dim hwId As String
         Dim packetRead() As Byte
         Dim bytesRead As Integer
         Dim crc As UInt16
@@ -488,13 +488,13 @@ Module selnevexFunctions
             Array.Copy(packetRead, 12, BuggyDetails.hw_version, 0, 4)
             Array.Copy(packetRead, 16, BuggyDetails.boot_loader_version, 0, 4)
             BuggyDetails.decimal_serial_number = GetDecimalSerialNumber(packetRead, 2, 4)
-            CommandString = "H"
+            hwId = "H"
             For ptr = 3 To 1 Step -2
-                CommandString = CommandString + Chr(BuggyDetails.hw_version(ptr - 1) + &H30)
-                CommandString = CommandString + Chr(BuggyDetails.hw_version(ptr) + &H30)
+                hwId = hwId + Chr(BuggyDetails.hw_version(ptr - 1) + &H30)
+                hwId = hwId + Chr(BuggyDetails.hw_version(ptr) + &H30)
             Next
 
-            BuggyDetails.hw_id = CommandString
+            BuggyDetails.hw_id = hwId
             ' Type 4 matches the Case 4 branch of GetRemoteBinaryVersion, which writes into
             ' BuggyDetails.sw_version.
             BuggyDetails.upgrade_command = 4
@@ -1185,17 +1185,17 @@ Module selnevexFunctions
 
         Dim success As Boolean
         Dim selnevexCourse(2819) As Byte
-        Dim temp As String
+        Dim courseAddress As String
 
         If Len(ssCourseData.city) > 0 Then
-            temp = ssCourseData.address + ", " + ssCourseData.city
+            courseAddress = ssCourseData.address + ", " + ssCourseData.city
         Else
-            temp = ssCourseData.address
+            courseAddress = ssCourseData.address
         End If
 
         ' The address field is 40 bytes at offsets 42-81. Name, telephone and pro are not trimmed
         ' here and must fit 30, 16 and 16 bytes.
-        temp = Mid(temp, 1, 40)
+        courseAddress = Mid(courseAddress, 1, 40)
 
         ' An all-zero course id is replaced by &HFF, 0 and the two slot bytes.
         If ssCourseData.course_id(0) = 0 And ssCourseData.course_id(1) = 0 And ssCourseData.course_id(2) = 0 And ssCourseData.course_id(3) = 0 Then
@@ -1211,7 +1211,7 @@ Module selnevexFunctions
         Array.Copy(ssCourseData.mapped_version, 0, selnevexCourse, 8, 2)
         Array.Copy(ssCourseData.mapped_date, 0, selnevexCourse, 10, 2)
         System.Text.Encoding.ASCII.GetBytes(ssCourseData.name, 0, Len(ssCourseData.name), selnevexCourse, 12)
-        System.Text.Encoding.ASCII.GetBytes(temp, 0, Len(temp), selnevexCourse, 42)
+        System.Text.Encoding.ASCII.GetBytes(courseAddress, 0, Len(courseAddress), selnevexCourse, 42)
         System.Text.Encoding.ASCII.GetBytes(ssCourseData.telephone, 0, Len(ssCourseData.telephone), selnevexCourse, 82)
         System.Text.Encoding.ASCII.GetBytes(ssCourseData.pro_name, 0, Len(ssCourseData.pro_name), selnevexCourse, 98)
         Array.Copy(ssCourseData.male_par, 0, selnevexCourse, 114, 9)
@@ -1532,7 +1532,7 @@ Module selnevexFunctions
     ''' </summary>
     Function LoadCourse(ByVal CourseID As String) As Boolean
 
-        Dim progressString As String
+        Dim xmlData As String
         Dim courseData(2819) As Byte
         Dim StrokeIndexData(79) As Byte
         Dim SlotNumber As Integer
@@ -1587,12 +1587,12 @@ Module selnevexFunctions
 
             Else
 
-                progressString = ""
+                xmlData = ""
                 Array.Clear(courseData, 0, courseData.Length)
                 Call selnevexFunctions.UpdateProgressBar(True, "Retrieving course from database")
-                If MySql.GetMySqlData("course.php?", "CourseID=" & Val(CourseID) & "&SSID=" & ssUserDetails.decimal_serial_number & "&Micro=" & Micro & "&ModelID=" & ssUserDetails.model_id, progressString) Then
+                If MySql.GetMySqlData("course.php?", "CourseID=" & Val(CourseID) & "&SSID=" & ssUserDetails.decimal_serial_number & "&Micro=" & Micro & "&ModelID=" & ssUserDetails.model_id, xmlData) Then
                     HasStrokeIndex = False
-                    If MySql.CourseDetail(progressString, courseData, StrokeIndexData, HasStrokeIndex, blobData) Then
+                    If MySql.CourseDetail(xmlData, courseData, StrokeIndexData, HasStrokeIndex, blobData) Then
 
                         If Micro Then
                             If SetMicroCourse(courseData, blobData) Then
