@@ -59,18 +59,18 @@ Module selnevexFunctions
             ' Shifting the buffer left by 8 drops the header. The offsets below are therefore
             ' payload offsets, and they match the ones SetSelnevexUserDetails writes.
             Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
-            Array.Copy(packetRead, 0, ssUserDetails.info_version, 0, 2)
-            Array.Copy(packetRead, 2, ssUserDetails.sw_version, 0, 4)
-            Array.Copy(packetRead, 6, ssUserDetails.hw_version, 0, 4)
-            Array.Copy(packetRead, 20, ssUserDetails.reg_date, 0, 2)
-            ssUserDetails.owners_name = BinaryToString(packetRead, 22, 30)
-            ssUserDetails.owners_address = BinaryToString(packetRead, 52, 40)
-            ssUserDetails.owners_telephone = BinaryToString(packetRead, 92, 16)
+            Array.Copy(packetRead, INFO_VERSION, ssUserDetails.info_version, 0, szINFO_VERSION)
+            Array.Copy(packetRead, SW_VERSION, ssUserDetails.sw_version, 0, szSW_VERSION)
+            Array.Copy(packetRead, HW_VERSION, ssUserDetails.hw_version, 0, szHW_VERSION)
+            Array.Copy(packetRead, REG_DATE, ssUserDetails.reg_date, 0, szREG_DATE)
+            ssUserDetails.owners_name = BinaryToString(packetRead, OWNER_NAME, szOWNER_NAME)
+            ssUserDetails.owners_address = BinaryToString(packetRead, OWNER_ADDRESS, szOWNER_ADDRESS)
+            ssUserDetails.owners_telephone = BinaryToString(packetRead, OWNER_TELEPHONE, szOWNER_TELEPHONE)
             ' The serial is payload bytes 10-17. It is kept both as 16 hex digits and as a decimal
             ' string built from a 64-bit value.
             ssUserDetails.serial_number = GetSerialNumber(packetRead, 10, 8)
-            Array.Copy(packetRead, 124, ssUserDetails.features, 0, 4)
-            Array.Copy(packetRead, 128, ssUserDetails.clubs, 0, 28)
+            Array.Copy(packetRead, SS_FEATURES, ssUserDetails.features, 0, szSS_FEATURES)
+            Array.Copy(packetRead, SS_CLUBS, ssUserDetails.clubs, 0, szSS_CLUBS)
             ssUserDetails.decimal_serial_number = GetDecimalSerialNumber(packetRead, 10, 8)
             ' Builds hw_id as "H" followed by hw_version bytes 2, 3, 0 and 1, each offset by ASCII
             ' '0'. For hw_version {0,1,0,4} the result is "H0401". A byte above 9 gives a
@@ -110,13 +110,13 @@ Module selnevexFunctions
 
             ' These two copies are overwritten by GetDeviceDetails below when info_version(1) is
             ' 2.
-            Array.Copy(packetRead, 2, selnevexDetails.sw_version, 0, 4)
-            Array.Copy(packetRead, 6, selnevexDetails.hw_version, 0, 4)
+            Array.Copy(packetRead, SW_VERSION, selnevexDetails.sw_version, 0, szSW_VERSION)
+            Array.Copy(packetRead, HW_VERSION, selnevexDetails.hw_version, 0, szHW_VERSION)
             selnevexDetails.hw_id = hwId
             selnevexDetails.upgrade_command = 0
             ' Image type 2 matches the Case 2 branch of GetRemoteBinaryVersion, which writes into
             ' selnevexDetails.sw_version.
-            selnevexDetails.binary_image_type = &H2
+            selnevexDetails.binary_image_type = BINARY_TYPE_SELNEVEX_FIRMWARE
 
             ' Device 0 is queried first. When it reports model_id(0) = 4, device 1 is queried into
             ' the same structure. The C7001 test then sees the second answer.
@@ -190,10 +190,10 @@ Module selnevexFunctions
                 ' If neither flag is set, hw_id and model_id keep their previous values.
                 If SS9000 Then
                     selnevexDetails.hw_id = "H0100"
-                    ssUserDetails.model_id = "11"
+                    ssUserDetails.model_id = C9001
                 ElseIf SS9500 Then
                     selnevexDetails.hw_id = "H9500"
-                    ssUserDetails.model_id = "17"
+                    ssUserDetails.model_id = C9500
                 End If
 
                 selnevexDetails.model_id(0) = 7
@@ -267,13 +267,13 @@ Module selnevexFunctions
         If bytesRead = 30 Then
 
             Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
-            Array.Copy(packetRead, 0, RemoteDetails.info_version, 0, 2)
-            RemoteDetails.serial_number = GetSerialNumber(packetRead, 2, 4)
-            Array.Copy(packetRead, 6, RemoteDetails.model_id, 0, 2)
-            Array.Copy(packetRead, 8, RemoteDetails.sw_version, 0, 4)
-            Array.Copy(packetRead, 12, RemoteDetails.hw_version, 0, 4)
-            Array.Copy(packetRead, 16, RemoteDetails.boot_loader_version, 0, 4)
-            RemoteDetails.decimal_serial_number = GetDecimalSerialNumber(packetRead, 2, 4)
+            Array.Copy(packetRead, REMOTE_INFO_VERSION, RemoteDetails.info_version, 0, szREMOTE_INFO_VERSION)
+            RemoteDetails.serial_number = GetSerialNumber(packetRead, REMOTE_SERIAL_NUMBER, szREMOTE_SERIAL_NUMBER)
+            Array.Copy(packetRead, REMOTE_MODEL_ID, RemoteDetails.model_id, 0, szREMOTE_MODEL_ID)
+            Array.Copy(packetRead, REMOTE_SW_VERSION, RemoteDetails.sw_version, 0, szREMOTE_SW_VERSION)
+            Array.Copy(packetRead, REMOTE_HW_VERSION, RemoteDetails.hw_version, 0, szREMOTE_HW_VERSION)
+            Array.Copy(packetRead, REMOTE_BOOTLOADER_VERSION, RemoteDetails.boot_loader_version, 0, szREMOTE_BOOTLOADER_VERSION)
+            RemoteDetails.decimal_serial_number = GetDecimalSerialNumber(packetRead, REMOTE_SERIAL_NUMBER, szREMOTE_SERIAL_NUMBER)
             hwId = "H"
             For ptr = 3 To 1 Step -2
                 hwId = hwId + Chr(RemoteDetails.hw_version(ptr - 1) + &H30)
@@ -281,8 +281,8 @@ Module selnevexFunctions
             Next
 
             RemoteDetails.hw_id = hwId
-            RemoteDetails.upgrade_command = 3
-            RemoteDetails.binary_image_type = 3
+            RemoteDetails.upgrade_command = SET_UPGRADE_TYPE_REMOTE
+            RemoteDetails.binary_image_type = BINARY_TYPE_REMOTE_FIRMWARE
 
             ' The flag is rewritten on every successful read, so it never carries over from a
             ' previously connected remote.
@@ -325,11 +325,11 @@ Module selnevexFunctions
 
         If bytesRead = 26 Then
             Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
-            Array.Copy(packetRead, 0, device.info_version, 0, 2)
-            Array.Copy(packetRead, 2, device.sw_version, 0, 4)
-            Array.Copy(packetRead, 6, device.hw_version, 0, 4)
-            Array.Copy(packetRead, 10, device.boot_loader_version, 0, 4)
-            Array.Copy(packetRead, 14, device.model_id, 0, 2)
+            Array.Copy(packetRead, DEVICE_INFO_VERSION, device.info_version, 0, szDEVICE_INFO_VERSION)
+            Array.Copy(packetRead, DEVICE_SW_VERSION, device.sw_version, 0, szDEVICE_SW_VERSION)
+            Array.Copy(packetRead, DEVICE_HW_VERSION, device.hw_version, 0, szDEVICE_HW_VERSION)
+            Array.Copy(packetRead, DEVICE_BL_VERSION, device.boot_loader_version, 0, szDEVICE_BL_VERSION)
+            Array.Copy(packetRead, DEVICE_MODEL_ID, device.model_id, 0, szDEVICE_MODEL_ID)
             Return True
         Else
             Return False
@@ -362,7 +362,7 @@ Module selnevexFunctions
 
         If bytesRead = 16 Then
             Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
-            Array.Copy(packetRead, 2, RemoteDetails.remote_pin, 0, 4)
+            Array.Copy(packetRead, REMOTE_PIN_NUMBER, RemoteDetails.remote_pin, 0, szREMOTE_PIN_NUMBER)
             Return True
         Else
             Return False
@@ -433,11 +433,11 @@ Module selnevexFunctions
 
             Select Case BinaryType
 
-                Case 2
-                    Array.Copy(packetRead, 4, selnevexDetails.sw_version, 0, 4)
+                Case BINARY_TYPE_SELNEVEX_FIRMWARE
+                    Array.Copy(packetRead, SW_BINARY_VERSION, selnevexDetails.sw_version, 0, szSW_BINARY_VERSION)
 
-                Case 4
-                    Array.Copy(packetRead, 4, BuggyDetails.sw_version, 0, 4)
+                Case BINARY_TYPE_MC_FIRMWARE
+                    Array.Copy(packetRead, SW_BINARY_VERSION, BuggyDetails.sw_version, 0, szSW_BINARY_VERSION)
 
             End Select
 
@@ -497,8 +497,8 @@ Module selnevexFunctions
             BuggyDetails.hw_id = hwId
             ' Type 4 matches the Case 4 branch of GetRemoteBinaryVersion, which writes into
             ' BuggyDetails.sw_version.
-            BuggyDetails.upgrade_command = 4
-            BuggyDetails.binary_image_type = 4
+            BuggyDetails.upgrade_command = SET_UPGRADE_TYPE_MC
+            BuggyDetails.binary_image_type = BINARY_TYPE_MC_FIRMWARE
             Return True
 
         Else
@@ -593,23 +593,23 @@ Module selnevexFunctions
 
         Next
 
-        Array.Copy(mailboxData, 0, ssCourseData.info_version, 0, 2)
-        Array.Copy(mailboxData, 2, ssCourseData.slot_position, 0, 2)
-        Array.Copy(mailboxData, 4, ssCourseData.course_id, 0, 4)
-        Array.Copy(mailboxData, 8, ssCourseData.mapped_version, 0, 2)
-        Array.Copy(mailboxData, 10, ssCourseData.mapped_date, 0, 2)
-        ssCourseData.name = BinaryToString(mailboxData, 12, 30)
-        ssCourseData.address = BinaryToString(mailboxData, 42, 40)
-        ssCourseData.telephone = BinaryToString(mailboxData, 82, 16)
-        ssCourseData.pro_name = BinaryToString(mailboxData, 98, 16)
-        Array.Copy(mailboxData, 114, ssCourseData.male_par, 0, 9)
-        Array.Copy(mailboxData, 123, ssCourseData.female_par, 0, 9)
-        Array.Copy(mailboxData, 132, ssCourseData.course_data, 0, 2688)
+        Array.Copy(mailboxData, COURSE_INFO, ssCourseData.info_version, 0, szCOURSE_INFO)
+        Array.Copy(mailboxData, COURSE_SLOT, ssCourseData.slot_position, 0, szCOURSE_SLOT)
+        Array.Copy(mailboxData, COURSE_WEB_ID, ssCourseData.course_id, 0, szCOURSE_WEB_ID)
+        Array.Copy(mailboxData, COURSE_MAPPED_VERSION, ssCourseData.mapped_version, 0, szCOURSE_MAPPED_VERSION)
+        Array.Copy(mailboxData, COURSE_MAPPED_DATE, ssCourseData.mapped_date, 0, szCOURSE_MAPPED_DATE)
+        ssCourseData.name = BinaryToString(mailboxData, COURSE_NAME, szCOURSE_NAME)
+        ssCourseData.address = BinaryToString(mailboxData, COURSE_ADDRESS, szCOURSE_ADDRESS)
+        ssCourseData.telephone = BinaryToString(mailboxData, COURSE_TELEPHONE, szCOURSE_TELEPHONE)
+        ssCourseData.pro_name = BinaryToString(mailboxData, COURSE_PRO_NAME, szCOURSE_PRO_NAME)
+        Array.Copy(mailboxData, COURSE_MALE_PAR, ssCourseData.male_par, 0, szCOURSE_MALE_PAR)
+        Array.Copy(mailboxData, COURSE_FEMALE_PAR, ssCourseData.female_par, 0, szCOURSE_FEMALE_PAR)
+        Array.Copy(mailboxData, COURSE_DATA, ssCourseData.course_data, 0, szCOURSE_DATA)
 
-        If Version = 2 Then
+        If Version = COURSE_INFO_VERSION_V2 Then
             ' The stroke index is read only for version 2. For version 1 it stays as 80 zero bytes
             ' from the ReDim.
-            Array.Copy(mailboxData, 2820, ssCourseData.stroke_index, 0, 80)
+            Array.Copy(mailboxData, STROKE_INDEX, ssCourseData.stroke_index, 0, szSTROKE_INDEX)
         End If
 
         Call selnevexFunctions.UpdateProgressBar(True, "Course retrieved", , True)
@@ -981,10 +981,10 @@ Module selnevexFunctions
         j = 0
         While j < 10
 
-            Array.Copy(mailboxData, 2 + mailboxPtr, ssGameList(j).game_slot, 0, 2)
-            Array.Copy(mailboxData, 4 + mailboxPtr, ssGameList(j).web_id, 0, 4)
-            Array.Copy(mailboxData, 8 + mailboxPtr, ssGameList(j).game_date, 0, 2)
-            Array.Copy(mailboxData, 10 + mailboxPtr, ssGameList(j).course_name, 0, 30)
+            Array.Copy(mailboxData, GAME_SLOT_POSITION + mailboxPtr, ssGameList(j).game_slot, 0, szGAME_SLOT_POSITION)
+            Array.Copy(mailboxData, GAME_COURSE_WEB_ID + mailboxPtr, ssGameList(j).web_id, 0, szGAME_COURSE_WEB_ID)
+            Array.Copy(mailboxData, GAME_DATE + mailboxPtr, ssGameList(j).game_date, 0, szGAME_DATE)
+            Array.Copy(mailboxData, GAME_COURSE_NAME + mailboxPtr, ssGameList(j).course_name, 0, szGAME_COURSE_NAME)
             mailboxPtr = mailboxPtr + 38
             j = j + 1
 
@@ -1055,35 +1055,35 @@ Module selnevexFunctions
 
             If bytesRead = 150 Or bytesRead = 197 Then
                 Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
-                Array.Copy(packetRead, 0, ssGameScore.game_version, 0, 2)
-                Array.Copy(packetRead, 2, ssGameScore.course_slot_position, 0, 2)
-                Array.Copy(packetRead, 4, ssGameScore.male_par, 0, 9)
-                Array.Copy(packetRead, 13, ssGameScore.female_par, 0, 9)
-                Array.Copy(packetRead, 22, ssGameScore.game_id, 0, 4)
-                Array.Copy(packetRead, 26, ssGameScore.game_date, 0, 2)
-                Array.Copy(packetRead, 28, ssGameScore.course_web_id, 0, 4)
+                Array.Copy(packetRead, GAME_SCORE_VERSION, ssGameScore.game_version, 0, szGAME_SCORE_VERSION)
+                Array.Copy(packetRead, GAME_SCORE_SLOT_POSITION, ssGameScore.course_slot_position, 0, szGAME_SCORE_SLOT_POSITION)
+                Array.Copy(packetRead, GAME_SCORE_MALE_PAR, ssGameScore.male_par, 0, szGAME_SCORE_MALE_PAR)
+                Array.Copy(packetRead, GAME_SCORE_FEMALE_PAR, ssGameScore.female_par, 0, szGAME_SCORE_FEMALE_PAR)
+                Array.Copy(packetRead, GAME_SCORE_GAME_ID, ssGameScore.game_id, 0, szGAME_SCORE_GAME_ID)
+                Array.Copy(packetRead, GAME_SCORE_GAME_DATE, ssGameScore.game_date, 0, szGAME_SCORE_GAME_DATE)
+                Array.Copy(packetRead, GAME_SCORE_WEB_ID, ssGameScore.course_web_id, 0, szGAME_SCORE_WEB_ID)
                 Call selnevexFunctions.UpdateProgressBar()
                 j = 0
                 ' There are 18 holes of 6 bytes each, starting at payload 32: bitmap, shots,
                 ' putts, penalties and a 2-byte drive distance. They end at 140, where the version
                 ' 2 fields begin.
                 While j < 18
-                    ssHoleScore(j).ScoreBitmap = packetRead(32 + mailboxPtr)
-                    ssHoleScore(j).ShotsTaken = packetRead(33 + mailboxPtr)
-                    ssHoleScore(j).Puttstaken = packetRead(34 + mailboxPtr)
-                    ssHoleScore(j).Penalties = packetRead(35 + mailboxPtr)
-                    Array.Copy(packetRead, 36 + mailboxPtr, ssHoleScore(j).DriveDistance, 0, 2)
+                    ssHoleScore(j).ScoreBitmap = packetRead(GAME_SCORE_BIT_MAP + mailboxPtr)
+                    ssHoleScore(j).ShotsTaken = packetRead(GAME_SCORE_SHOTS_TAKEN + mailboxPtr)
+                    ssHoleScore(j).Puttstaken = packetRead(GAME_SCORE_PUTTS_TAKEN + mailboxPtr)
+                    ssHoleScore(j).Penalties = packetRead(GAME_SCORE_PENALTIES_TAKEN + mailboxPtr)
+                    Array.Copy(packetRead, GAME_SCORE_DRIVE_DISTANCE + mailboxPtr, ssHoleScore(j).DriveDistance, 0, szGAME_SCORE_DRIVE_DISTANCE)
                     mailboxPtr = mailboxPtr + 6
                     j = j + 1
                 End While
 
                 ' This test follows the requested Version, not the reply length.
                 If Version = 2 Then
-                    Array.Copy(packetRead, 140, ssGameScore.TimeUtc, 0, 4)
-                    ssGameScore.Handicap = packetRead(144)
-                    ssGameScore.ScoreType = packetRead(145)
-                    ssGameScore.Gender = packetRead(146)
-                    Array.Copy(packetRead, 147, ssGameScore.StrokeIndex, 0, 40)
+                    Array.Copy(packetRead, GAME_TIME_UTC, ssGameScore.TimeUtc, 0, szGAME_TIME_UTC)
+                    ssGameScore.Handicap = packetRead(GAME_HANDICAP)
+                    ssGameScore.ScoreType = packetRead(GAME_SCORE_TYPE)
+                    ssGameScore.Gender = packetRead(GAME_GENDER)
+                    Array.Copy(packetRead, GAME_STROKE_INDEX, ssGameScore.StrokeIndex, 0, szGAME_STROKE_INDEX)
                 End If
 
                 Success = True
@@ -1131,15 +1131,15 @@ Module selnevexFunctions
         Array.Clear(userDetailsCommand, 0, userDetailsCommand.Length)
         Call selnevexFunctions.UpdateProgressBar(True, "Downloading user details to " + DeviceName, 4)
 
-        Array.Copy(ssUserDetails.info_version, 0, userDetailsCommand, 0, 2)
-        Array.Copy(ssUserDetails.sw_version, 0, userDetailsCommand, 2, 4)
-        Array.Copy(ssUserDetails.hw_version, 0, userDetailsCommand, 6, 4)
-        Array.Copy(ssUserDetails.reg_date, 0, userDetailsCommand, 20, 2)
-        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_name, 0, Len(ssUserDetails.owners_name), userDetailsCommand, 22)
-        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_address, 0, Len(ssUserDetails.owners_address), userDetailsCommand, 52)
-        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_telephone, 0, Len(ssUserDetails.owners_telephone), userDetailsCommand, 92)
-        Array.Copy(ssUserDetails.features, 0, userDetailsCommand, 124, 4)
-        Array.Copy(ssUserDetails.clubs, 0, userDetailsCommand, 128, 28)
+        Array.Copy(ssUserDetails.info_version, 0, userDetailsCommand, INFO_VERSION, szINFO_VERSION)
+        Array.Copy(ssUserDetails.sw_version, 0, userDetailsCommand, SW_VERSION, szSW_VERSION)
+        Array.Copy(ssUserDetails.hw_version, 0, userDetailsCommand, HW_VERSION, szHW_VERSION)
+        Array.Copy(ssUserDetails.reg_date, 0, userDetailsCommand, REG_DATE, szREG_DATE)
+        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_name, 0, Len(ssUserDetails.owners_name), userDetailsCommand, OWNER_NAME)
+        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_address, 0, Len(ssUserDetails.owners_address), userDetailsCommand, OWNER_ADDRESS)
+        System.Text.Encoding.ASCII.GetBytes(ssUserDetails.owners_telephone, 0, Len(ssUserDetails.owners_telephone), userDetailsCommand, OWNER_TELEPHONE)
+        Array.Copy(ssUserDetails.features, 0, userDetailsCommand, SS_FEATURES, szSS_FEATURES)
+        Array.Copy(ssUserDetails.clubs, 0, userDetailsCommand, SS_CLUBS, szSS_CLUBS)
         Call selnevexFunctions.UpdateProgressBar()
         System.Threading.Thread.Sleep(500)
 
@@ -1195,7 +1195,7 @@ Module selnevexFunctions
 
         ' The address field is 40 bytes at offsets 42-81. Name, telephone and pro are not trimmed
         ' here and must fit 30, 16 and 16 bytes.
-        courseAddress = Mid(courseAddress, 1, 40)
+        courseAddress = Mid(courseAddress, 1, szCOURSE_ADDRESS)
 
         ' An all-zero course id is replaced by &HFF, 0 and the two slot bytes.
         If ssCourseData.course_id(0) = 0 And ssCourseData.course_id(1) = 0 And ssCourseData.course_id(2) = 0 And ssCourseData.course_id(3) = 0 Then
@@ -1205,25 +1205,25 @@ Module selnevexFunctions
             ssCourseData.course_id(3) = ssCourseData.slot_position(1)
         End If
 
-        Array.Copy(ssCourseData.info_version, 0, selnevexCourse, 0, 2)
-        Array.Copy(ssCourseData.slot_position, 0, selnevexCourse, 2, 2)
-        Array.Copy(ssCourseData.course_id, 0, selnevexCourse, 4, 4)
-        Array.Copy(ssCourseData.mapped_version, 0, selnevexCourse, 8, 2)
-        Array.Copy(ssCourseData.mapped_date, 0, selnevexCourse, 10, 2)
-        System.Text.Encoding.ASCII.GetBytes(ssCourseData.name, 0, Len(ssCourseData.name), selnevexCourse, 12)
-        System.Text.Encoding.ASCII.GetBytes(courseAddress, 0, Len(courseAddress), selnevexCourse, 42)
-        System.Text.Encoding.ASCII.GetBytes(ssCourseData.telephone, 0, Len(ssCourseData.telephone), selnevexCourse, 82)
-        System.Text.Encoding.ASCII.GetBytes(ssCourseData.pro_name, 0, Len(ssCourseData.pro_name), selnevexCourse, 98)
-        Array.Copy(ssCourseData.male_par, 0, selnevexCourse, 114, 9)
-        Array.Copy(ssCourseData.female_par, 0, selnevexCourse, 123, 9)
-        Array.Copy(ssCourseData.course_data, 0, selnevexCourse, 132, 2688)
+        Array.Copy(ssCourseData.info_version, 0, selnevexCourse, COURSE_INFO, szCOURSE_INFO)
+        Array.Copy(ssCourseData.slot_position, 0, selnevexCourse, COURSE_SLOT, szCOURSE_SLOT)
+        Array.Copy(ssCourseData.course_id, 0, selnevexCourse, COURSE_WEB_ID, szCOURSE_WEB_ID)
+        Array.Copy(ssCourseData.mapped_version, 0, selnevexCourse, COURSE_MAPPED_VERSION, szCOURSE_MAPPED_VERSION)
+        Array.Copy(ssCourseData.mapped_date, 0, selnevexCourse, COURSE_MAPPED_DATE, szCOURSE_MAPPED_DATE)
+        System.Text.Encoding.ASCII.GetBytes(ssCourseData.name, 0, Len(ssCourseData.name), selnevexCourse, COURSE_NAME)
+        System.Text.Encoding.ASCII.GetBytes(courseAddress, 0, Len(courseAddress), selnevexCourse, COURSE_ADDRESS)
+        System.Text.Encoding.ASCII.GetBytes(ssCourseData.telephone, 0, Len(ssCourseData.telephone), selnevexCourse, COURSE_TELEPHONE)
+        System.Text.Encoding.ASCII.GetBytes(ssCourseData.pro_name, 0, Len(ssCourseData.pro_name), selnevexCourse, COURSE_PRO_NAME)
+        Array.Copy(ssCourseData.male_par, 0, selnevexCourse, COURSE_MALE_PAR, szCOURSE_MALE_PAR)
+        Array.Copy(ssCourseData.female_par, 0, selnevexCourse, COURSE_FEMALE_PAR, szCOURSE_FEMALE_PAR)
+        Array.Copy(ssCourseData.course_data, 0, selnevexCourse, COURSE_DATA, szCOURSE_DATA)
 
-        If ssCourseData.info_version(1) = 2 Then
+        If ssCourseData.info_version(1) = COURSE_INFO_VERSION_V2 Then
             ' Setting byte 1 to 2 marks the version 2 layout. The stroke index is then appended at
             ' offset 2820.
-            selnevexCourse(1) = 2
+            selnevexCourse(1) = COURSE_INFO_VERSION_V2
             Array.Resize(selnevexCourse, selnevexCourse.Length + ssCourseData.stroke_index.Length)
-            Array.Copy(ssCourseData.stroke_index, 0, selnevexCourse, 2820, ssCourseData.stroke_index.Length)
+            Array.Copy(ssCourseData.stroke_index, 0, selnevexCourse, STROKE_INDEX, ssCourseData.stroke_index.Length)
         End If
 
         If selnevexFunctions.SetSelnevexCourse(selnevexCourse) Then
@@ -1332,7 +1332,7 @@ Module selnevexFunctions
         userDetailsCommand(8 + extraBytes) = (crc >> 8) And &HFF
 
         ' Only the final packet gets the longer timeout. The value is not restored here.
-        CommsPortTimeOut = 16000
+        CommsPortTimeOut = PORT_TIMEOUT_HIGH
         Call FileIO.SendReceivePacket(userDetailsCommand, 8 + extraBytes + 2, packetRead, bytesRead)
 
         ' Reply byte 5 must be 11, the number of the last packet. Both course sizes reach 11
@@ -1443,7 +1443,7 @@ Module selnevexFunctions
         courseCommand(courseCommand.Length - 1) = crc And &HFF
         courseCommand(courseCommand.Length - 2) = (crc >> 8) And &HFF
         Call selnevexFunctions.UpdateProgressBar()
-        CommsPortTimeOut = 16000
+        CommsPortTimeOut = PORT_TIMEOUT_HIGH
         Call FileIO.SendReceivePacket(courseCommand, 14, packetRead, bytesRead)
         System.Windows.Forms.Application.DoEvents()
         Call selnevexFunctions.UpdateProgressBar()
@@ -1481,7 +1481,7 @@ Module selnevexFunctions
         gameCommand(gameCommand.Length - 1) = crc And &HFF
         gameCommand(gameCommand.Length - 2) = (crc >> 8) And &HFF
         Call selnevexFunctions.UpdateProgressBar()
-        CommsPortTimeOut = 16000
+        CommsPortTimeOut = PORT_TIMEOUT_HIGH
         Call FileIO.SendReceivePacket(gameCommand, 14, packetRead, bytesRead)
         System.Windows.Forms.Application.DoEvents()
         Call selnevexFunctions.UpdateProgressBar()
@@ -1507,11 +1507,11 @@ Module selnevexFunctions
     Function RegisterUnit() As Boolean
 
         ssUserDetails.owners_name = mRegistrationDetails.user_first_name + " " + mRegistrationDetails.user_last_name
-        ssUserDetails.owners_name = Mid(ssUserDetails.owners_name, 1, 30)
+        ssUserDetails.owners_name = Mid(ssUserDetails.owners_name, 1, szOWNER_NAME)
         ssUserDetails.owners_address = mRegistrationDetails.user_address
-        ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, 40)
+        ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, szOWNER_ADDRESS)
         ssUserDetails.owners_telephone = mRegistrationDetails.user_telephone_number
-        ssUserDetails.owners_telephone = Mid(ssUserDetails.owners_telephone, 1, 16)
+        ssUserDetails.owners_telephone = Mid(ssUserDetails.owners_telephone, 1, szOWNER_TELEPHONE)
 
         Dim reg_date As Integer
         selnevexFunctions.DateToSsFormat(mRegistrationDetails.registration_date, reg_date)
@@ -1620,9 +1620,9 @@ Module selnevexFunctions
                             If StrokeIndexSupport Then
                                 If HasStrokeIndex Then
                                     If StrokeIndexSupport Then
-                                        courseData(1) = 2
+                                        courseData(1) = COURSE_INFO_VERSION_V2
                                         Array.Resize(courseData, courseData.Length + StrokeIndexData.Length)
-                                        Array.Copy(StrokeIndexData, 0, courseData, 2820, StrokeIndexData.Length)
+                                        Array.Copy(StrokeIndexData, 0, courseData, STROKE_INDEX, StrokeIndexData.Length)
                                     End If
                                 End If
                             End If
