@@ -58,7 +58,7 @@ Module selnevexFunctions
 
             ' Shifting the buffer left by 8 drops the header. The offsets below are therefore
             ' payload offsets, and they match the ones SetSelnevexUserDetails writes.
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
             Array.Copy(packetRead, INFO_VERSION, ssUserDetails.info_version, 0, szINFO_VERSION)
             Array.Copy(packetRead, SW_VERSION, ssUserDetails.sw_version, 0, szSW_VERSION)
             Array.Copy(packetRead, HW_VERSION, ssUserDetails.hw_version, 0, szHW_VERSION)
@@ -266,7 +266,7 @@ Module selnevexFunctions
 
         If bytesRead = 30 Then
 
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
             Array.Copy(packetRead, REMOTE_INFO_VERSION, RemoteDetails.info_version, 0, szREMOTE_INFO_VERSION)
             RemoteDetails.serial_number = GetSerialNumber(packetRead, REMOTE_SERIAL_NUMBER, szREMOTE_SERIAL_NUMBER)
             Array.Copy(packetRead, REMOTE_MODEL_ID, RemoteDetails.model_id, 0, szREMOTE_MODEL_ID)
@@ -324,7 +324,7 @@ Module selnevexFunctions
         Call FileIO.SendReceivePacket(userDetailsCommand, userDetailsCommand.Length, packetRead, bytesRead)
 
         If bytesRead = 26 Then
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
             Array.Copy(packetRead, DEVICE_INFO_VERSION, device.info_version, 0, szDEVICE_INFO_VERSION)
             Array.Copy(packetRead, DEVICE_SW_VERSION, device.sw_version, 0, szDEVICE_SW_VERSION)
             Array.Copy(packetRead, DEVICE_HW_VERSION, device.hw_version, 0, szDEVICE_HW_VERSION)
@@ -361,7 +361,7 @@ Module selnevexFunctions
         Call FileIO.SendReceivePacket(userDetailsCommand, userDetailsCommand.Length, packetRead, bytesRead)
 
         If bytesRead = 16 Then
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
             Array.Copy(packetRead, REMOTE_PIN_NUMBER, RemoteDetails.remote_pin, 0, szREMOTE_PIN_NUMBER)
             Return True
         Else
@@ -429,7 +429,7 @@ Module selnevexFunctions
 
         If bytesRead = 22 Then
 
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
 
             Select Case BinaryType
 
@@ -480,7 +480,7 @@ Module selnevexFunctions
 
         If bytesRead = 30 Then
 
-            Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+            Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
             Array.Copy(packetRead, 0, BuggyDetails.info_version, 0, 2)
             BuggyDetails.serial_number = GetSerialNumber(packetRead, 2, 4)
             Array.Copy(packetRead, 6, BuggyDetails.model_id, 0, 2)
@@ -570,7 +570,7 @@ Module selnevexFunctions
             Call FileIO.SendReceivePacket(courseDataCommand, 14, packetRead, bytesRead)
 
             If bytesRead = 290 Or bytesRead = 110 Or bytesRead = 30 Then
-                Array.Copy(packetRead, 8, mailboxData, mailboxPtr, bytesRead)
+                Array.Copy(packetRead, CMD_LEN, mailboxData, mailboxPtr, bytesRead)
                 SuccessFlag = True
             Else
                 SuccessFlag = False
@@ -720,7 +720,7 @@ Module selnevexFunctions
             Call FileIO.SendReceivePacket(coursesCommand, coursesCommand.Length, packetRead, bytesRead)
 
             If bytesRead = 290 Or bytesRead = 152 Or bytesRead = 12 Then
-                Array.Copy(packetRead, 8, mailboxData, mailboxPtr, bytesRead)
+                Array.Copy(packetRead, CMD_LEN, mailboxData, mailboxPtr, bytesRead)
                 GetCourseListEnhanced = True
             Else
                 GetCourseListEnhanced = False
@@ -838,7 +838,7 @@ Module selnevexFunctions
             Call FileIO.SendReceivePacket(coursesCommand, 10, packetRead, bytesRead)
 
             If bytesRead = 290 Or bytesRead = 152 Or bytesRead = 12 Then
-                Array.Copy(packetRead, 8, mailboxData, slotStart, bytesRead)
+                Array.Copy(packetRead, CMD_LEN, mailboxData, slotStart, bytesRead)
                 Success = True
             Else
                 Success = False
@@ -961,7 +961,7 @@ Module selnevexFunctions
             Call FileIO.SendReceivePacket(gamesCommand, 10, packetRead, bytesRead)
 
             If bytesRead = 290 Or bytesRead = 112 Then
-                Array.Copy(packetRead, 8, mailboxData, slotStart, bytesRead)
+                Array.Copy(packetRead, CMD_LEN, mailboxData, slotStart, bytesRead)
                 Success = True
             Else
                 Success = False
@@ -1054,7 +1054,7 @@ Module selnevexFunctions
             Call selnevexFunctions.UpdateProgressBar()
 
             If bytesRead = 150 Or bytesRead = 197 Then
-                Array.Copy(packetRead, 8, packetRead, 0, packetRead.Length - 8)
+                Array.Copy(packetRead, CMD_LEN, packetRead, 0, packetRead.Length - CMD_LEN)
                 Array.Copy(packetRead, GAME_SCORE_VERSION, ssGameScore.game_version, 0, szGAME_SCORE_VERSION)
                 Array.Copy(packetRead, GAME_SCORE_SLOT_POSITION, ssGameScore.course_slot_position, 0, szGAME_SCORE_SLOT_POSITION)
                 Array.Copy(packetRead, GAME_SCORE_MALE_PAR, ssGameScore.male_par, 0, szGAME_SCORE_MALE_PAR)
@@ -1145,7 +1145,7 @@ Module selnevexFunctions
 
         ' This shift must come after the payload is built and before the header bytes are written.
         ' Array.Copy handles overlapping source and destination ranges.
-        Array.Copy(userDetailsCommand, 0, userDetailsCommand, 8, userDetailsCommand.Length - 8)
+        Array.Copy(userDetailsCommand, 0, userDetailsCommand, CMD_LEN, userDetailsCommand.Length - CMD_LEN)
         ' &HA4 is 164, which is 8 + 156. The CRC goes at bytes 164-165, and 166 bytes are sent.
         userDetailsCommand(0) = &HA4
         userDetailsCommand(1) = 0
@@ -1277,8 +1277,8 @@ Module selnevexFunctions
             totalPackets = totalPackets + 1  ' Increment total packets by 1 to deal with leftover bytes.
         End If
 
-        userDetailsCommand(0) = (mailboxDataSize + 8) And &HFF
-        userDetailsCommand(1) = ((mailboxDataSize + 8) >> 8) And &HFF
+        userDetailsCommand(0) = (mailboxDataSize + CMD_LEN) And &HFF
+        userDetailsCommand(1) = ((mailboxDataSize + CMD_LEN) >> 8) And &HFF
         userDetailsCommand(2) = &H1
         userDetailsCommand(3) = &H2
         userDetailsCommand(6) = (totalPackets >> 8) And &HFF
@@ -1293,13 +1293,13 @@ Module selnevexFunctions
 
             ' Make a copy of the data into the upload message.
             ' The length will depend on if this is the last packet before the server closes the connection
-            Array.Copy(CourseData, ptr, userDetailsCommand, 8, mailboxDataSize)
+            Array.Copy(CourseData, ptr, userDetailsCommand, CMD_LEN, mailboxDataSize)
             ptr = ptr + mailboxDataSize
 
             ' Calculate and insert the checksum.
-            crc = FileIO.Crc16(userDetailsCommand, 2, 8 + mailboxDataSize)
-            userDetailsCommand(8 + mailboxDataSize + 1) = crc And &HFF
-            userDetailsCommand(8 + mailboxDataSize) = (crc >> 8) And &HFF
+            crc = FileIO.Crc16(userDetailsCommand, 2, CMD_LEN + mailboxDataSize)
+            userDetailsCommand(CMD_LEN + mailboxDataSize + 1) = crc And &HFF
+            userDetailsCommand(CMD_LEN + mailboxDataSize) = (crc >> 8) And &HFF
 
             ' Send the message
             Call FileIO.SendReceivePacket(userDetailsCommand, maxPacketSize, packetRead, bytesRead)
@@ -1320,20 +1320,20 @@ Module selnevexFunctions
         Loop While (dataSize - ptr) >= mailboxDataSize
 
         ' Now send the remainder....
-        userDetailsCommand(0) = (8 + extraBytes) And &HFF
-        userDetailsCommand(1) = ((8 + extraBytes) >> 8) And &HFF
+        userDetailsCommand(0) = (CMD_LEN + extraBytes) And &HFF
+        userDetailsCommand(1) = ((CMD_LEN + extraBytes) >> 8) And &HFF
         userDetailsCommand(4) = (packetCount >> 8) And &HFF
         userDetailsCommand(5) = packetCount And &HFF
-        Array.Copy(CourseData, ptr, userDetailsCommand, 8, extraBytes)
+        Array.Copy(CourseData, ptr, userDetailsCommand, CMD_LEN, extraBytes)
 
         ' Calculate and insert the checksum.
-        crc = FileIO.Crc16(userDetailsCommand, 2, extraBytes + 8)
-        userDetailsCommand(8 + extraBytes + 1) = crc And &HFF
-        userDetailsCommand(8 + extraBytes) = (crc >> 8) And &HFF
+        crc = FileIO.Crc16(userDetailsCommand, 2, extraBytes + CMD_LEN)
+        userDetailsCommand(CMD_LEN + extraBytes + 1) = crc And &HFF
+        userDetailsCommand(CMD_LEN + extraBytes) = (crc >> 8) And &HFF
 
         ' Only the final packet gets the longer timeout. The value is not restored here.
         CommsPortTimeOut = PORT_TIMEOUT_HIGH
-        Call FileIO.SendReceivePacket(userDetailsCommand, 8 + extraBytes + 2, packetRead, bytesRead)
+        Call FileIO.SendReceivePacket(userDetailsCommand, CMD_LEN + extraBytes + CRC_LEN, packetRead, bytesRead)
 
         ' Reply byte 5 must be 11, the number of the last packet. Both course sizes reach 11
         ' packets.
@@ -1696,8 +1696,8 @@ Module selnevexFunctions
         ' gives a maximum of 0, which leaves the previous maximum in place.
         Call selnevexFunctions.UpdateProgressBar(True, "Downloading firmware version " + firmwareVersions(Upgrade.versionPtr).version, totalPackets / 10)
 
-        userDetailsCommand(0) = (mailboxDataSize + 8) And &HFF
-        userDetailsCommand(1) = ((mailboxDataSize + 8) >> 8) And &HFF
+        userDetailsCommand(0) = (mailboxDataSize + CMD_LEN) And &HFF
+        userDetailsCommand(1) = ((mailboxDataSize + CMD_LEN) >> 8) And &HFF
         userDetailsCommand(6) = (totalPackets >> 8) And &HFF
         userDetailsCommand(7) = totalPackets And &HFF
         userDetailsCommand(2) = &H1
@@ -1722,15 +1722,15 @@ Module selnevexFunctions
                 ptr = ptr + mailboxDataSize - 2
 
             Else
-                Array.Copy(ssFirmware, ptr, userDetailsCommand, 8, mailboxDataSize)
+                Array.Copy(ssFirmware, ptr, userDetailsCommand, CMD_LEN, mailboxDataSize)
                 ptr = ptr + mailboxDataSize
             End If
 
 
             ' Calculate and insert the checksum.
-            crc = FileIO.Crc16(userDetailsCommand, 2, 8 + mailboxDataSize)
-            userDetailsCommand(8 + mailboxDataSize + 1) = crc And &HFF
-            userDetailsCommand(8 + mailboxDataSize) = (crc >> 8) And &HFF
+            crc = FileIO.Crc16(userDetailsCommand, 2, CMD_LEN + mailboxDataSize)
+            userDetailsCommand(CMD_LEN + mailboxDataSize + 1) = crc And &HFF
+            userDetailsCommand(CMD_LEN + mailboxDataSize) = (crc >> 8) And &HFF
 
             ' Send the message
             Call FileIO.SendReceivePacket(userDetailsCommand, maxPacketSize, packetRead, bytesRead)
@@ -1758,21 +1758,21 @@ Module selnevexFunctions
 
         ' Now send the remainder....
 
-        userDetailsCommand(0) = (8 + extraBytes) And &HFF
-        userDetailsCommand(1) = ((8 + extraBytes) >> 8) And &HFF
+        userDetailsCommand(0) = (CMD_LEN + extraBytes) And &HFF
+        userDetailsCommand(1) = ((CMD_LEN + extraBytes) >> 8) And &HFF
         userDetailsCommand(2) = &H1
         userDetailsCommand(3) = &H22
         userDetailsCommand(4) = (packetCount >> 8) And &HFF
         userDetailsCommand(5) = packetCount And &HFF
-        Array.Copy(ssFirmware, ptr, userDetailsCommand, 8, extraBytes)
+        Array.Copy(ssFirmware, ptr, userDetailsCommand, CMD_LEN, extraBytes)
 
         ' Calculate and insert the checksum.
-        crc = FileIO.Crc16(userDetailsCommand, 2, 8 + extraBytes)
-        userDetailsCommand(8 + extraBytes + 1) = crc And &HFF
-        userDetailsCommand(8 + extraBytes) = (crc >> 8) And &HFF
+        crc = FileIO.Crc16(userDetailsCommand, 2, CMD_LEN + extraBytes)
+        userDetailsCommand(CMD_LEN + extraBytes + 1) = crc And &HFF
+        userDetailsCommand(CMD_LEN + extraBytes) = (crc >> 8) And &HFF
 
         ' Send the end of data packet
-        Call FileIO.SendReceivePacket(userDetailsCommand, 8 + extraBytes + 2, packetRead, Upgrade.bytesRead)
+        Call FileIO.SendReceivePacket(userDetailsCommand, CMD_LEN + extraBytes + CRC_LEN, packetRead, Upgrade.bytesRead)
 
         ' Send a disconnect message (11) of the correct format:
         userDetailsCommand(0) = 11
@@ -1902,8 +1902,8 @@ Module selnevexFunctions
 
         Call selnevexFunctions.UpdateProgressBar(True, "Downloading firmware version " + firmwareVersions(Upgrade.versionPtr).version, totalPackets / 10)
 
-        userDetailsCommand(0) = (mailboxDataSize + 8) And &HFF
-        userDetailsCommand(1) = ((mailboxDataSize + 8) >> 8) And &HFF
+        userDetailsCommand(0) = (mailboxDataSize + CMD_LEN) And &HFF
+        userDetailsCommand(1) = ((mailboxDataSize + CMD_LEN) >> 8) And &HFF
         userDetailsCommand(6) = (totalPackets >> 8) And &HFF
         userDetailsCommand(7) = totalPackets And &HFF
         userDetailsCommand(2) = &H1
@@ -1935,15 +1935,15 @@ Module selnevexFunctions
                 ptr = ptr + mailboxDataSize - 8
 
             Else
-                Array.Copy(ssFirmware, ptr, userDetailsCommand, 8, mailboxDataSize)
+                Array.Copy(ssFirmware, ptr, userDetailsCommand, CMD_LEN, mailboxDataSize)
                 ptr = ptr + mailboxDataSize
             End If
 
 
             ' Calculate and insert the checksum.
-            crc = FileIO.Crc16(userDetailsCommand, 2, 8 + mailboxDataSize)
-            userDetailsCommand(8 + mailboxDataSize + 1) = crc And &HFF
-            userDetailsCommand(8 + mailboxDataSize) = (crc >> 8) And &HFF
+            crc = FileIO.Crc16(userDetailsCommand, 2, CMD_LEN + mailboxDataSize)
+            userDetailsCommand(CMD_LEN + mailboxDataSize + 1) = crc And &HFF
+            userDetailsCommand(CMD_LEN + mailboxDataSize) = (crc >> 8) And &HFF
 
             ' Send the message
             Call FileIO.SendReceivePacket(userDetailsCommand, maxPacketSize, packetRead, bytesRead)
@@ -1971,21 +1971,21 @@ Module selnevexFunctions
         Loop While (arraySize - ptr) >= mailboxDataSize
 
         ' Now send the remainder....
-        userDetailsCommand(0) = (8 + extraBytes) And &HFF
-        userDetailsCommand(1) = ((8 + extraBytes) >> 8) And &HFF
+        userDetailsCommand(0) = (CMD_LEN + extraBytes) And &HFF
+        userDetailsCommand(1) = ((CMD_LEN + extraBytes) >> 8) And &HFF
         userDetailsCommand(2) = &H1
         userDetailsCommand(3) = &H23
         userDetailsCommand(4) = (packetCount >> 8) And &HFF
         userDetailsCommand(5) = packetCount And &HFF
-        Array.Copy(ssFirmware, ptr, userDetailsCommand, 8, extraBytes)
+        Array.Copy(ssFirmware, ptr, userDetailsCommand, CMD_LEN, extraBytes)
 
         ' Calculate and insert the checksum.
-        crc = FileIO.Crc16(userDetailsCommand, 2, 8 + extraBytes)
-        userDetailsCommand(8 + extraBytes + 1) = crc And &HFF
-        userDetailsCommand(8 + extraBytes) = (crc >> 8) And &HFF
+        crc = FileIO.Crc16(userDetailsCommand, 2, CMD_LEN + extraBytes)
+        userDetailsCommand(CMD_LEN + extraBytes + 1) = crc And &HFF
+        userDetailsCommand(CMD_LEN + extraBytes) = (crc >> 8) And &HFF
 
         ' Send the end of data packet
-        Call FileIO.SendReceivePacket(userDetailsCommand, 8 + extraBytes + 2, packetRead, Upgrade.bytesRead)
+        Call FileIO.SendReceivePacket(userDetailsCommand, CMD_LEN + extraBytes + CRC_LEN, packetRead, Upgrade.bytesRead)
 
         ' Send a disconnect message (11) of the correct format:
         userDetailsCommand(0) = 11
