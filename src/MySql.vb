@@ -5,19 +5,12 @@ Imports System.Text.Encoding
 Module MySql
 
     Public Function GetMySqlData(ByRef ScripName As String, ByRef RequestData As String, ByRef XmlResponse As String) As Boolean
-        Dim URLstring As String
         Dim RegistryAddress As String
-        Dim ErrorMessage As String
         Dim ReceiveDataStream As Stream
         Dim WebResp As WebResponse
-        Dim fullResponse As String
-        Dim StrM As Stream
         Dim SR As StreamReader
-        Dim ContentLength As Integer
         Dim PostBytes() As Byte
         Dim WebReq As HttpWebRequest
-        Dim noCachePolicy As System.Net.Cache.HttpRequestCachePolicy
-        Dim errorSize As Integer
 
         XmlResponse = ""
         GetMySqlData = True
@@ -35,9 +28,8 @@ Module MySql
 
         Try
             WebReq = CType(WebRequest.Create(RegistryAddress), HttpWebRequest)
-            noCachePolicy = New System.Net.Cache.HttpRequestCachePolicy(System.Net.Cache.HttpRequestCacheLevel.NoCacheNoStore)
             WebReq.Proxy = Nothing
-            WebReq.CachePolicy = noCachePolicy
+            WebReq.CachePolicy = New System.Net.Cache.HttpRequestCachePolicy(System.Net.Cache.HttpRequestCacheLevel.NoCacheNoStore)
             WebReq.Method = "POST"
             WebReq.ContentType = "application/x-www-form-urlencoded"
             WebReq.UserAgent = "SureAnalaysis/1.0"
@@ -46,9 +38,8 @@ Module MySql
             WebReq.ReadWriteTimeout = 60000
             Net.ServicePointManager.Expect100Continue = False
             PostBytes = System.Text.Encoding.UTF8.GetBytes(RequestData)
-            ContentLength = PostBytes.Length
 
-            WebReq.ContentLength = ContentLength
+            WebReq.ContentLength = PostBytes.Length
             Application.DoEvents()
             ReceiveDataStream = WebReq.GetRequestStream()
             ReceiveDataStream.Write(PostBytes, 0, PostBytes.Length)
@@ -58,18 +49,15 @@ Module MySql
             UpdateProgressBar(True)
             WebResp = WebReq.GetResponse()
 
-            fullResponse = CType(WebResp, HttpWebResponse).StatusDescription & vbNewLine
             UpdateProgressBar(True)
             ReceiveDataStream = WebResp.GetResponseStream
             SR = New StreamReader(ReceiveDataStream)
-            ErrorMessage = SR.ReadToEnd
-            XmlResponse = ErrorMessage
+            XmlResponse = SR.ReadToEnd
             UpdateProgressBar(True)
 
             ' Check for error tag
             If InStr(XmlResponse, "error message=") > 0 Then
-                errorSize = Len(XmlResponse)
-                If errorSize < 2000 Then  ' Display error message if it is less than 2000 char long
+                If Len(XmlResponse) < 2000 Then  ' Display error message if it is less than 2000 char long
 
                     DisplaySqlErrorMessage(XmlResponse)
                 Else
@@ -118,7 +106,6 @@ Module MySql
     Public Function GetCourses(ByVal listID As String, ByRef courseList() As String) As Boolean
         Dim xmlData As String
         Dim reader As XmlTextReader
-        Dim i As Integer
         GetCourses = True
         xmlData = ""
 
@@ -150,11 +137,7 @@ Module MySql
         Dim strRegionCode As String
         Dim strRegionName As String
 
-        Dim i As Integer
         Dim Status As Boolean
-        Dim NextLine As String
-        Dim StartPos As Integer
-        Dim EndPos As Integer
         Dim xmlData As String
         Dim reader As XmlTextReader
 
@@ -301,15 +284,12 @@ Module MySql
     End Function
 
     Public Function IsRegistered() As Boolean
-        Dim StartPos As Integer
-        Dim EndPos As Integer
         Dim xmlData As String
         Dim reader As XmlTextReader
 
         Dim RequestData As String
         Dim firmwareVersion As String
         Dim hardwareVersion As String
-        Dim swVersion As String
 
         Dim k As Integer
 
@@ -321,7 +301,6 @@ Module MySql
 
         k = 0
         hardwareVersion = ""
-        swVersion = Application.ProductVersion
         ' Assign program version number in HEX format MMMmmIII
         firmwareVersion = Hex(ssUserDetails.sw_version(2)) & Hex(ssUserDetails.sw_version(3)) & Hex(ssUserDetails.sw_version(0)) & Hex(ssUserDetails.sw_version(1))
         ' Create hardware version
@@ -734,7 +713,6 @@ Module MySql
         Dim CourseString As String
         Dim TempPtr As Integer
         Dim UUenCodeBuffer(4000) As Byte
-        Dim EncodedString As String
         Dim UUdeCodeBuffer(2692) As Byte
 
         'Retrieve courseid for new course
@@ -760,8 +738,7 @@ Module MySql
         End If
         Array.Copy(ssCourseData.course_data, 0, UUdeCodeBuffer, 1, 2688)
         TempPtr = uuEncode(UUdeCodeBuffer, 2689, UUenCodeBuffer, 0)
-        EncodedString = ASCII.GetString(UUenCodeBuffer, 0, TempPtr)
-        CourseString = AddEscapeCodes(EncodedString)
+        CourseString = AddEscapeCodes(ASCII.GetString(UUenCodeBuffer, 0, TempPtr))
         CommsProgressBar.Text = "Uploading course to database"
 
         If GetMySqlData("course_submit.php?", "SSID=" & ssUserDetails.decimal_serial_number & _
@@ -795,8 +772,6 @@ Module MySql
     End Function
 
     Public Function SelnevexSubmit(ByRef xmlData As String) As Boolean
-        Dim NextLine As String
-        Dim sessionId As String
         Dim sex As String
         Dim location As String
         Dim subscription As String
@@ -897,14 +872,10 @@ Module MySql
 
         Dim Address() As String = {"", "", "", ""}
         Dim StartLine As String
-        Dim NextLine As String
-        Dim StartPos As Integer
-        Dim EndPos As Integer
         Dim xmlData As String
         Dim reader As XmlTextReader
 
         mySqlUserDetails = True
-        NextLine = ""
 
         UpdateProgressBar(True, "Retrieving user details")
 
@@ -1019,11 +990,9 @@ Module MySql
                             End If
                         End If
                     Case "SubscriptionType"
-                        Dim subscriptionVal As String
                         reader.Read()
                         If reader.NodeType = XmlNodeType.Text Then
-                            subscriptionVal = reader.Value
-                            Select Case subscriptionVal
+                            Select Case reader.Value
                                 Case "2"
                                     UserDetails.SubscriptionTypeLabel.Text = "Silver Membership"
                                 Case "9"
@@ -1068,13 +1037,9 @@ Module MySql
         Dim reader As XmlTextReader
         Dim UUdeCodeBuffer(4000) As Byte
         Dim MicroBuffer(7267) As Byte
-        Dim StartPos As Integer
-        Dim EndPos As Integer
-        Dim Line As String
         Dim Address As String
         Dim City As String
         Dim i As Integer, j As Integer, k As Integer
-        Dim encodedString As String
         Dim uuDecodeCount As Integer
         Address = ""
         City = ""

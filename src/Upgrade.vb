@@ -44,12 +44,9 @@ Module Upgrade
                 If Update.ShowDialog = DialogResult.Yes Then
                     UpdateProgressBar(True, "Downloading software upgrade - please wait", 50)
                     If GetFtpFile(firmwareVersions(versionPtr).url, firmwareVersions(versionPtr).filename, firmwareVersions(versionPtr).subdir, firmwareVersions(versionPtr).username, firmwareVersions(versionPtr).password) Then
-                        Dim str2del As String
                         Dim fileName As String
-                        Dim retVal As Integer
                         fileName = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\daldevan\" & firmwareVersions(versionPtr).subdir & "\" & firmwareVersions(versionPtr).filename
-                        str2del = "msiexec.exe /i " & Chr(34) & fileName & Chr(34) & " /qb"
-                        retVal = Shell(str2del, AppWinStyle.MinimizedFocus)
+                        Shell("msiexec.exe /i " & Chr(34) & fileName & Chr(34) & " /qb", AppWinStyle.MinimizedFocus)
                         Exit Function
                     Else
                         MessageBox.Show("File download failed.", "Ftp Download Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -132,15 +129,12 @@ Module Upgrade
                 Dim myString As String() = System.IO.File.ReadAllLines(eCaddieDriveId & "APP\version.ini")
                 For fn = 0 To myString.Length - 1
                     If InStr(myString(fn), "[VERSION]") > 0 Then
-                        Dim demoAppVersion As String
-                        demoAppVersion = Mid(myString(fn + 1), 5)
-                        ss9000xDemoAppVersion = demoAppVersion
+                        ss9000xDemoAppVersion = Mid(myString(fn + 1), 5)
                         Exit For
                     End If
                 Next
             Else
-                Dim titleString As String = "[VERSION]" & vbNewLine & "ver=1"
-                System.IO.File.WriteAllText(eCaddieDriveId & "APP\version.ini", titleString)
+                System.IO.File.WriteAllText(eCaddieDriveId & "APP\version.ini", "[VERSION]" & vbNewLine & "ver=1")
                 ss9000xDemoAppVersion = "1"
             End If
         End If
@@ -311,7 +305,6 @@ Module Upgrade
         Dim Dbuffer(2047) As Byte ' Read the content into a buffer
         Dim length As Integer = 0
         Dim localFile As String
-        Dim ftpfileUrl As String
         Dim ind As Integer
         GetFtpFile = True
         Try
@@ -322,8 +315,7 @@ Module Upgrade
                 System.IO.Directory.CreateDirectory(localFile)
                 localFile = localFile & "\" & remotefile
             End If
-            ftpfileUrl = host & "/" & remotefile
-            Dim ftpRequest As System.Net.FtpWebRequest = DirectCast(System.Net.WebRequest.Create(ftpfileUrl), System.Net.FtpWebRequest)
+            Dim ftpRequest As System.Net.FtpWebRequest = DirectCast(System.Net.WebRequest.Create(host & "/" & remotefile), System.Net.FtpWebRequest)
             ftpRequest.Credentials = New System.Net.NetworkCredential(username, password)
             ftpRequest.KeepAlive = False
             ftpRequest.UseBinary = True
