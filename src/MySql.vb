@@ -553,7 +553,7 @@ Module MySql
 
             xmlData = ""
 
-            If GetMySqlData("courses.php?", "CountryCode=" & CountryCode & "&RegionCode=" & Regioncode & "&SubRegionCode=0" & "&DBCode=" & DBCode & "&CourseName=" & AddEscapeCodes(CourseName) & "&page=" & CStr(CurrentPage), xmlData) Then
+            If GetMySqlData("courses.php?", "CountryCode=" & CountryCode & "&RegionCode=" & Regioncode & "&SubRegionCode=0" & "&DBCode=" & DBCode & "&CourseName=" & AddEscapeCodes(CourseName) & "&page=" & CurrentPage, xmlData) Then
 
                 reader = New XmlTextReader(New IO.StringReader(xmlData))
                 reader.Read()  ' Skip the root element
@@ -569,7 +569,7 @@ Module MySql
                     If reader.Name = "course" And reader.NodeType = XmlNodeType.Element Then
                         CourseDownloads.DatabaseGridView.Rows.Add()
                         CurrentRow = CurrentRow + 1
-                        CourseDownloads.RetrievedCourseCountLabel.Text = "Retrieved Course Count = " & CStr(CurrentRow + 1)
+                        CourseDownloads.RetrievedCourseCountLabel.Text = "Retrieved Course Count = " & CurrentRow + 1
                     End If
                     Select Case reader.Name
                         Case "CourseID"
@@ -616,13 +616,13 @@ Module MySql
                             If reader.NodeType = XmlNodeType.Text Then
                                 With CourseDownloads.DatabaseGridView.Rows(CurrentRow)
                                     Select Case reader.Value
-                                        Case CStr(1)
+                                        Case "1"
                                             .Cells("DatabaseMappingStatus").Value = "Complete"
-                                        Case CStr(2)
+                                        Case "2"
                                             .Cells("DatabaseMappingStatus").Value = "Green Points Only"
-                                        Case CStr(3)
+                                        Case "3"
                                             .Cells("DatabaseMappingStatus").Value = "Greens and Hazards"
-                                        Case CStr(4)
+                                        Case "4"
                                             .Cells("DatabaseMappingStatus").Value = "To be mapped"
                                     End Select
                                 End With
@@ -1268,7 +1268,7 @@ Module MySql
             oBufPtr = oBufPtr + 1
             For I As Integer = 0 To CurrentIndex - 1 Step 3
 
-                bOutput(oBufPtr) = CodeOf(CByte(((iBuffer(CurrentChar))) >> 2) + &H20)
+                bOutput(oBufPtr) = CodeOf((iBuffer(CurrentChar) >> 2) + &H20)
                 bOutput(oBufPtr + 1) = CodeOf(CByte(((iBuffer(CurrentChar) And &H3) << 4) Or ((iBuffer(CurrentChar + 1) >> 4) And &HF)) + &H20)
                 bOutput(oBufPtr + 2) = CodeOf(CByte(((iBuffer(CurrentChar + 1) And &HF) << 2) Or ((iBuffer(CurrentChar + 2) >> 6) And &H3)) + &H20)
                 bOutput(oBufPtr + 3) = CodeOf(CByte(((iBuffer(CurrentChar + 2) And &H3F) << 0) + &H20))
@@ -1322,7 +1322,7 @@ Module MySql
         Dim parString As String = ""
         Dim i As Integer
         For i = 0 To 8
-            parString = parString & CStr(Val(CByte(par(i) >> 4))) & CStr(Val(par(i) And &HF))
+            parString = parString & CStr(par(i) >> 4) & CStr(par(i) And &HF)
         Next i
 
         Return parString
