@@ -25,22 +25,22 @@ Module Messages
     ''' last one wins; with none, values from an earlier call are shown again.
     ''' </summary>
     Public Function DisplaySqlErrorMessage(ByRef xmlResponse As String) As Boolean
-        Dim T As XmlTextReader
+        Dim reader As XmlTextReader
         Try
-            T = New Xml.XmlTextReader(New IO.StringReader(xmlResponse))
+            reader = New Xml.XmlTextReader(New IO.StringReader(xmlResponse))
             ' With no resolver, external DTDs or entities named in the response are not fetched.
-            T.XmlResolver = Nothing
+            reader.XmlResolver = Nothing
             ' This first Read consumes the opening node, so that node is never tested as an error
             ' element.
-            T.Read()
-            While T.Read()
-                If T.Name = "error" AndAlso T.NodeType = XmlNodeType.Element Then
+            reader.Read()
+            While reader.Read()
+                If reader.Name = "error" AndAlso reader.NodeType = XmlNodeType.Element Then
                     ' If the attribute is missing, the reader stays on the element, whose Value is
                     ' empty.
-                    T.MoveToAttribute("message")
-                    ErrorMessage = T.Value
-                    T.MoveToAttribute("errorcode")
-                    ErrorCode = T.Value
+                    reader.MoveToAttribute("message")
+                    ErrorMessage = reader.Value
+                    reader.MoveToAttribute("errorcode")
+                    ErrorCode = reader.Value
                 End If
             End While
             DisplayErrorMessages.ShowDialog()

@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.Text.Encoding
 Module MySql
 
-    Public Function GetMySqlData(ByRef ScripName As String, ByRef RequestData As String, ByRef XmlResponse As String) As Boolean
+    Public Function GetMySqlData(ByRef ScriptName As String, ByRef RequestData As String, ByRef XmlResponse As String) As Boolean
         Dim RegistryAddress As String
         Dim ReceiveDataStream As Stream
         Dim WebResp As WebResponse
@@ -17,13 +17,13 @@ Module MySql
         InternetDown = False  'Assume that everything is fine at the start of the communication
         Dim LocalDebug As Boolean = False
         If LocalDebug Then
-            If InStr(ScripName, "mgi") = 0 Then
-                RegistryAddress = "http://localhost/selnevex/" & "daldevan/" & ScripName
+            If InStr(ScriptName, "mgi") = 0 Then
+                RegistryAddress = "http://localhost/selnevex/" & "daldevan/" & ScriptName
             Else
-                RegistryAddress = "http://192.168.0.1/public_html/" & ScripName
+                RegistryAddress = "http://192.168.0.1/public_html/" & ScriptName
             End If
         Else
-            RegistryAddress = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "HomeURL", Nothing)) & ScripName
+            RegistryAddress = CStr(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "HomeURL", Nothing)) & ScriptName
         End If
 
         Try
@@ -709,7 +709,7 @@ Module MySql
 
     Public Function CourseSubmit(ByRef xmlData As String) As Boolean
         Dim CourseID As String
-        Dim sessionId As String
+        Dim xmlResponse As String
         Dim CourseString As String
         Dim TempPtr As Integer
         Dim UUenCodeBuffer(4000) As Byte
@@ -730,7 +730,7 @@ Module MySql
             Exit Function
         End If
 
-        sessionId = ""
+        xmlResponse = ""
         If ssCourseData.info_version(0) = 128 Then
             UUdeCodeBuffer(0) = 1
         Else
@@ -762,7 +762,7 @@ Module MySql
                 "&ParHoleMale=" & ParArrayToString(ssCourseData.male_par) & _
                 "&ParHoleFemale=" & ParArrayToString(ssCourseData.female_par) & _
                 "&StrokeIndex=" & StrokeIndexToString(ssCourseData.stroke_index), _
-                sessionId) Then
+                xmlResponse) Then
             CourseSubmit = True
         Else
             MsgBox("There was a fatal error submitting the course to the database. " & vbNewLine & "Please check your Internet connection and try again.", MsgBoxStyle.Critical, "Upload Course to Database")

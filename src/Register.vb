@@ -13,13 +13,13 @@ Module Register
     Public Function RegisterDaldevan() As Boolean
 
         'open the database and write in data and then generate a session ID to update the selnevex server
-        Dim SSServerlUrl As String
+        Dim SSServerUrl As String
         'add url to customer information urls
         If Declarations.cmdID = "" Then
             ' A non-empty Declarations.cmdID replaces the registry base.
-            SSServerlUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
+            SSServerUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
         Else
-            SSServerlUrl = Declarations.cmdID
+            SSServerUrl = Declarations.cmdID
         End If
 
         Dim rndStr As String
@@ -40,18 +40,18 @@ Module Register
             Next
         End Using
 
-        Dim sessionestr As String
-        sessionestr = ""
+        Dim xmlData As String
+        xmlData = ""
         ' The session ID is stored before the browser opens, so the page can match the sessionid
         ' parameter. If storing fails, no page opens.
-        If MySql.AddSelnevexToDatabase(sessionestr, rndStr) Then
+        If MySql.AddSelnevexToDatabase(xmlData, rndStr) Then
 
 
-            SSServerlUrl = SSServerlUrl & "register.php?ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number & "&sessionid=" & rndStr & "&modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssmodelid=" & MySql.GetModelId(SelnevexDeclarations.selnevexDetails)
+            SSServerUrl = SSServerUrl & "register.php?ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number & "&sessionid=" & rndStr & "&modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssmodelid=" & MySql.GetModelId(SelnevexDeclarations.selnevexDetails)
             Try
                 ' Opening a URL starts the default browser. Failures are logged here and not
                 ' rethrown.
-                OpenBrowser(SSServerlUrl)
+                OpenBrowser(SSServerUrl)
             Catch ex As Exception
                 UsbServer.HandleException("Function RegisterDaldevan", ex)
             End Try
@@ -65,48 +65,48 @@ Module Register
     Public Function RenewSubscription() As Boolean
 
         'open the database and write in data and then generate a session ID to update the selnevex server
-        Dim SSServerlUrl As String
+        Dim SSServerUrl As String
 
         'add url to customer information urls
         If Declarations.cmdID = "" Then
-            SSServerlUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
+            SSServerUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
         Else
-            SSServerlUrl = Declarations.cmdID
+            SSServerUrl = Declarations.cmdID
         End If
 
-        SSServerlUrl = SSServerlUrl & "renew.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
+        SSServerUrl = SSServerUrl & "renew.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
         ' Unlike registration, exceptions from OpenBrowser reach the caller.
-        OpenBrowser(SSServerlUrl)
+        OpenBrowser(SSServerUrl)
     End Function
 
     Public Function UpgradeSubscription() As Boolean
-        Dim SSServerlUrl As String
+        Dim SSServerUrl As String
 
         'add url to customer information urls
         If Declarations.cmdID = "" Then
-            SSServerlUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
+            SSServerUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
         Else
-            SSServerlUrl = Declarations.cmdID
+            SSServerUrl = Declarations.cmdID
         End If
 
-        SSServerlUrl = SSServerlUrl & "upgrade.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
-        OpenBrowser(SSServerlUrl)
+        SSServerUrl = SSServerUrl & "upgrade.php?modelid=" & SelnevexDeclarations.ssUserDetails.model_id & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
+        OpenBrowser(SSServerUrl)
     End Function
 
     Public Function UpgradeLicense() As Boolean
-        Dim SSServerlUrl As String
+        Dim SSServerUrl As String
 
         'add url to customer information urls
         If Declarations.cmdID = "" Then
-            SSServerlUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
+            SSServerUrl = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\daldevan", "RegisterURL", Nothing)
         Else
-            SSServerlUrl = Declarations.cmdID
+            SSServerUrl = Declarations.cmdID
         End If
 
         ' The licence page takes the model as two parts joined by a dot, e.g. 3 and 1 give "3.1".
         ' These come from selnevexDetails, not ssUserDetails.
-        SSServerlUrl = SSServerlUrl & "license.php?modelid=" & SelnevexDeclarations.selnevexDetails.model_id(0) & "." & SelnevexDeclarations.selnevexDetails.model_id(1) & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
-        OpenBrowser(SSServerlUrl)
+        SSServerUrl = SSServerUrl & "license.php?modelid=" & SelnevexDeclarations.selnevexDetails.model_id(0) & "." & SelnevexDeclarations.selnevexDetails.model_id(1) & "&ssid=" & SelnevexDeclarations.ssUserDetails.decimal_serial_number
+        OpenBrowser(SSServerUrl)
     End Function
 
     ' Opens a page in the default browser. Mono's shell execute never starts xdg-open, so on
