@@ -514,7 +514,7 @@ Module MySql
                         reader.Read()
                         If reader.NodeType = XmlNodeType.Text Then
                             firmwareVersions(k).param1 = reader.Value
-                            If k <> 30 Then
+                            If k <> MAX_VERSIONS Then
                                 k = k + 1
                             Else
                                 k = 0
@@ -736,7 +736,7 @@ Module MySql
         Else
             UUdeCodeBuffer(0) = 0
         End If
-        Array.Copy(ssCourseData.course_data, 0, UUdeCodeBuffer, 1, 2688)
+        Array.Copy(ssCourseData.course_data, 0, UUdeCodeBuffer, 1, szCOURSE_DATA)
         TempPtr = uuEncode(UUdeCodeBuffer, 2689, UUenCodeBuffer, 0)
         CourseString = AddEscapeCodes(ASCII.GetString(UUenCodeBuffer, 0, TempPtr))
         CommsProgressBar.Text = "Uploading course to database"
@@ -1083,7 +1083,7 @@ Module MySql
                                 MsgBox("Major system error in CourseDetail.uudecoded course data wrong size", MsgBoxStyle.Critical, DeviceName)
                                 CourseDetail = False
                             Else
-                                Array.Copy(UUdeCodeBuffer, 1, CourseInfo, 132, uuDecodeCount - 1)
+                                Array.Copy(UUdeCodeBuffer, 1, CourseInfo, COURSE_DATA, uuDecodeCount - 1)
                             End If
 
                             If UUdeCodeBuffer(0) = 1 Then
@@ -1097,7 +1097,7 @@ Module MySql
                 Case "CoursePro"
                     reader.Read()
                     If reader.NodeType = XmlNodeType.Text Then
-                        ASCII.GetBytes(Mid(reader.Value, 1, 16)).CopyTo(CourseInfo, 98)
+                        ASCII.GetBytes(Mid(reader.Value, 1, szCOURSE_PRO_NAME)).CopyTo(CourseInfo, COURSE_PRO_NAME)
                     End If
                 Case "DateCourseModified"
                     reader.Read()
@@ -1116,7 +1116,7 @@ Module MySql
                 Case "Name"
                     reader.Read()
                     If reader.NodeType = XmlNodeType.Text Then
-                        ASCII.GetBytes(Mid(reader.Value, 1, 30)).CopyTo(CourseInfo, 12)
+                        ASCII.GetBytes(Mid(reader.Value, 1, szCOURSE_NAME)).CopyTo(CourseInfo, COURSE_NAME)
                     End If
                 Case "ParHoleFemale"
                     reader.Read()
@@ -1124,9 +1124,9 @@ Module MySql
                         ' Convert string into 4 bit nibbles and assign to info message
                         j = 0
                         For i = 0 To 17 Step 2
-                            CourseInfo(123 + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
-                            CourseInfo(123 + j) = CourseInfo(123 + j) << 4
-                            CourseInfo(123 + j) = CourseInfo(123 + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CourseInfo(COURSE_FEMALE_PAR + j) << 4
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CourseInfo(COURSE_FEMALE_PAR + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
                             j = j + 1
                         Next i
                     End If
@@ -1136,16 +1136,16 @@ Module MySql
                         ' Convert string into 4 bit nibbles and assign to info message
                         j = 0
                         For i = 0 To 17 Step 2
-                            CourseInfo(114 + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
-                            CourseInfo(114 + j) = (CourseInfo(114 + j) << 4) And &HF0
-                            CourseInfo(114 + j) = CourseInfo(114 + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
+                            CourseInfo(COURSE_MALE_PAR + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
+                            CourseInfo(COURSE_MALE_PAR + j) = (CourseInfo(COURSE_MALE_PAR + j) << 4) And &HF0
+                            CourseInfo(COURSE_MALE_PAR + j) = CourseInfo(COURSE_MALE_PAR + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
                             j = j + 1
                         Next i
                     End If
                 Case "Phone"
                     reader.Read()
                     If reader.NodeType = XmlNodeType.Text Then
-                        ASCII.GetBytes(Mid(reader.Value, 1, 16)).CopyTo(CourseInfo, 82)
+                        ASCII.GetBytes(Mid(reader.Value, 1, szCOURSE_TELEPHONE)).CopyTo(CourseInfo, COURSE_TELEPHONE)
                     End If
                 Case "male_stroke_index"
                     reader.Read()
@@ -1153,7 +1153,7 @@ Module MySql
                         j = 0
                         k = 1
                         Do While (j < 18)
-                            StrokeIndex(0 + j) = CByte(Val(Mid(reader.Value, k, 2)))
+                            StrokeIndex(MALE_STROKE_POSITION + j) = CByte(Val(Mid(reader.Value, k, 2)))
                             j = j + 1
                             k = k + 2
                         Loop
@@ -1165,7 +1165,7 @@ Module MySql
                         j = 0
                         k = 1
                         Do While (j < 18)
-                            StrokeIndex(0 + 38 + j) = CByte(Val(Mid(reader.Value, k, 2)))
+                            StrokeIndex(FEMALE_STROKE_POSITION + j) = CByte(Val(Mid(reader.Value, k, 2)))
                             j = j + 1
                             k = k + 2
                         Loop
@@ -1177,7 +1177,7 @@ Module MySql
                     If reader.NodeType = XmlNodeType.Text Then
                         j = 0
                         k = 1
-                        Do While j < 80
+                        Do While j < szSTROKE_INDEX
                             StrokeIndex(j) = CByte(Val("&H" & Mid(reader.Value, k, 2)))
                             j = j + 1
                             k = k + 2
@@ -1191,9 +1191,9 @@ Module MySql
                         ' Convert string into 4 bit nibbles and assign to info message
                         j = 0
                         For i = 0 To 17 Step 2
-                            CourseInfo(114 + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
-                            CourseInfo(114 + j) = (CourseInfo(114 + j) << 4) And &HF0
-                            CourseInfo(114 + j) = CourseInfo(114 + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
+                            CourseInfo(COURSE_MALE_PAR + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
+                            CourseInfo(COURSE_MALE_PAR + j) = (CourseInfo(COURSE_MALE_PAR + j) << 4) And &HF0
+                            CourseInfo(COURSE_MALE_PAR + j) = CourseInfo(COURSE_MALE_PAR + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
                             j = j + 1
                         Next i
                     End If
@@ -1203,16 +1203,16 @@ Module MySql
                         ' Convert string into 4 bit nibbles and assign to info message
                         j = 0
                         For i = 0 To 17 Step 2
-                            CourseInfo(123 + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
-                            CourseInfo(123 + j) = CourseInfo(123 + j) << 4
-                            CourseInfo(123 + j) = CourseInfo(123 + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CByte(Val(Mid(reader.Value, i + 1, 1)))
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CourseInfo(COURSE_FEMALE_PAR + j) << 4
+                            CourseInfo(COURSE_FEMALE_PAR + j) = CourseInfo(COURSE_FEMALE_PAR + j) Or (CByte(Val(Mid(reader.Value, i + 2, 1))) And &HF)
                             j = j + 1
                         Next i
                     End If
             End Select
         End While
 
-        ASCII.GetBytes(Mid(Address & "," & City, 1, 40)).CopyTo(CourseInfo, 42)
+        ASCII.GetBytes(Mid(Address & "," & City, 1, szCOURSE_ADDRESS)).CopyTo(CourseInfo, COURSE_ADDRESS)
 
     End Function
 

@@ -72,12 +72,12 @@ Module Upgrade
                 Case C5000
                     If Remote = True Then
                         softwareVersion = C5000
-                        GetRemoteBinaryVersion(2)
+                        GetRemoteBinaryVersion(BINARY_TYPE_SELNEVEX_FIRMWARE)
                         If FindVersion(selnevexDetails.hw_id) = True Then
                             InstallFirmware(selnevexDetails)
                         End If
                         softwareVersion = C8000
-                        GetRemoteBinaryVersion(4)
+                        GetRemoteBinaryVersion(BINARY_TYPE_MC_FIRMWARE)
                         If FindVersion(BuggyDetails.hw_id) = True Then
                             InstallFirmware(BuggyDetails)
                         End If
@@ -87,7 +87,7 @@ Module Upgrade
                         End If
                     Else
                         softwareVersion = C5000
-                        GetRemoteBinaryVersion(2)
+                        GetRemoteBinaryVersion(BINARY_TYPE_SELNEVEX_FIRMWARE)
                         FindVersion(selnevexDetails.hw_id)
                         InstallFirmware(selnevexDetails)
                     End If
@@ -201,7 +201,7 @@ Module Upgrade
     Public Function FindVersion(ByVal ProductName As String) As Boolean
         FindVersion = False
         versionPtr = 0
-        While versionPtr < 30
+        While versionPtr < MAX_VERSIONS
             If ProductName = firmwareVersions(versionPtr).name Then
                 FindVersion = True
                 Exit While
