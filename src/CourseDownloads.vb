@@ -55,7 +55,6 @@ Public Class CourseDownloads
 
     Private Function GetSs9000xCourseList(ByVal AerialMaps As Boolean) As Boolean
         Dim RowCount As Integer = 0
-        Dim courseCount As Integer = 0
 
         SelnevexGridView.Rows.Clear()
         Dim cinf As SortedList(Of String, SS9000XAPIDeclarations.course9000xDetail)
@@ -153,12 +152,12 @@ Public Class CourseDownloads
         End If
         If courseCount > 0 Then
             If courseCount > 1 Then
-                MsgBox("There are " & CStr(courseCount) & " self mapped courses on the " & DeviceName & " that " & vbCrLf & _
+                MsgBox("There are " & courseCount & " self mapped courses on the " & DeviceName & " that " & vbCrLf & _
                     "have not been uploaded to the course database." & vbCrLf & _
                     "These are in bold in the " & DeviceName & " course list." & vbCrLf & vbCrLf & _
                     "You can upload the course by clicking the Upload Course button.", MsgBoxStyle.Information, DeviceName & " User Mapped Courses")
             Else
-                MsgBox("There is " & CStr(courseCount) & " self mapped course on the " & DeviceName & " that " & vbCrLf & _
+                MsgBox("There is " & courseCount & " self mapped course on the " & DeviceName & " that " & vbCrLf & _
                        "has not been uploaded to the course database." & vbCrLf & _
                        "This is in bold in the " & DeviceName & " course list." & vbCrLf & vbCrLf & _
                        "You can upload the course by clicking the Upload Course button.", MsgBoxStyle.Information, DeviceName & " User Mapped Courses")

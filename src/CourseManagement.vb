@@ -448,9 +448,6 @@ Public Class CourseManagement
             Exit Sub
         End If
         '
-        ':local variable passed to the course submit
-        ':
-        Dim filename As String = ""
 
         ':close the form when managing courses
         ':
@@ -482,7 +479,7 @@ Public Class CourseManagement
                 ':submit the course and if that succeeds
                 ':update the selnevex
                 ':
-                If MySql.CourseSubmit(filename) Then
+                If MySql.CourseSubmit("") Then
                     '
                     ':update the users selnevex
                     '
@@ -709,7 +706,7 @@ Public Class CourseManagement
         If CourseIdValue < 99 Then
             CourseID.Text = "User mapped course"
         Else
-            CourseID.Text = CStr(Val(CourseIdValue))
+            CourseID.Text = CStr(CourseIdValue)
         End If
 
 
@@ -814,13 +811,13 @@ Public Class CourseManagement
             ':check that the system has got a country
             ':selection and the second regional selection
             '
-            If Val(CourseCountryComboBox.SelectedIndex.ToString) = -1 Then
+            If CourseCountryComboBox.SelectedIndex = -1 Then
                 CourseCountryLabel.ForeColor = Color.Red
                 ErrVal = True
             Else
                 CourseCountryLabel.ForeColor = Color.Black
             End If
-            If Val(CourseRegionComboBox.SelectedIndex.ToString) = -1 Then
+            If CourseRegionComboBox.SelectedIndex = -1 Then
                 CourseRegionLabel.ForeColor = Color.Red
                 ErrVal = True
             Else
