@@ -29,7 +29,7 @@ Public Class CourseManagement
         ':display selnevex name in titlebar
         Me.Text = " Connected to " & DeviceName & " - S/N: " & ssUserDetails.serial_number
 
-        Dim ssStrokeIndex As Byte
+        Dim courseVersion As Byte
 
         ':add all the countries into the country
         ':combo box on the course detail tab
@@ -88,15 +88,15 @@ Public Class CourseManagement
         ':otherwise nine holes only
         '
         If StrokeIndexSupport Then
-            ssStrokeIndex = 2
+            courseVersion = 2
         Else
-            ssStrokeIndex = 1
+            courseVersion = 1
         End If
 
         ' retrieve the details of the first course on the
         ' users course list to display initial course 
         '
-        If GetCourseData(SelnevexCourseListComboBox.SelectedValue, ssStrokeIndex) Then
+        If GetCourseData(SelnevexCourseListComboBox.SelectedValue, courseVersion) Then
 
             ':hole scoring, par values and hcap values will
             ':all be displayed
@@ -147,7 +147,7 @@ Public Class CourseManagement
         '
         Dim CourseListArray As New ArrayList
         Dim CourseIndex As Integer
-        Dim CourseCount As Boolean
+        Dim CourseFound As Boolean
 
         ':make the form visible
         ':
@@ -167,7 +167,7 @@ Public Class CourseManagement
         ':user has any courses mapped to their 
         ':selnevex (dp) yet
         '
-        CourseCount = False
+        CourseFound = False
         '
         ':initialise all the course detail
         '
@@ -199,7 +199,7 @@ Public Class CourseManagement
                     '
                     CourseListArray.Add(New SystemFunctions.selnevexCourseList _
                                        (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, 30), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
-                    CourseCount = True
+                    CourseFound = True
 
                 Else
 
@@ -213,7 +213,7 @@ Public Class CourseManagement
                         '
                         CourseListArray.Add(New SystemFunctions.selnevexCourseList _
                                            (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, 30), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
-                        CourseCount = True
+                        CourseFound = True
                     End If
 
                 End If
@@ -226,7 +226,7 @@ Public Class CourseManagement
         ':once the not found slot has been added to the list.
         ':User will then exit course management
         '
-        If Not CourseCount Then
+        If Not CourseFound Then
             CourseListArray.Add(New SystemFunctions.selnevexCourseList("-- None --", "-1"))
             MsgBox("You do not have any user mapped courses on your " & DeviceName & ".", MsgBoxStyle.Exclamation, DeviceName)
             Me.Close()
@@ -372,21 +372,21 @@ Public Class CourseManagement
         ':
         Me.Visible = False
 
-        Dim ssStrokeIndex As Byte
+        Dim courseVersion As Byte
 
         ':if support strokeindex then load
         ':both nine only and 18 hole courses
         ':otherwise nine holes only
         '
         If StrokeIndexSupport Then
-            ssStrokeIndex = 2
+            courseVersion = 2
         Else
-            ssStrokeIndex = 1
+            courseVersion = 1
         End If
 
         ':calls method to get course with passed slot number from selnevex
         ':
-        If GetCourseData(SelnevexCourseListComboBox.SelectedValue, ssStrokeIndex) Then
+        If GetCourseData(SelnevexCourseListComboBox.SelectedValue, courseVersion) Then
             '
             ':put form in visible mode
             ':
@@ -656,7 +656,7 @@ Public Class CourseManagement
         ':
         CourseNameTextBox.Text = ssCourseData.name
 
-        Dim Lenght As Integer
+        Dim CommaPosition As Integer
 
         ' The address is split into street and city only in manage mode. For other commands these
         ' two boxes are not filled here.
@@ -667,14 +667,14 @@ Public Class CourseManagement
             ':display that and put the remainder of the string
             ':in the city variable
             ':
-            Lenght = InStr(ssCourseData.address, ",")
+            CommaPosition = InStr(ssCourseData.address, ",")
 
-            If Lenght > 0 Then
+            If CommaPosition > 0 Then
 
-                CourseStreetTextBox.Text = Trim(Mid(ssCourseData.address, 1, Lenght - 1))
+                CourseStreetTextBox.Text = Trim(Mid(ssCourseData.address, 1, CommaPosition - 1))
                 CourseCityTextBox.Text = Trim(Mid(ssCourseData.address, _
-                                                  Lenght + 1, _
-                                                  Len(ssCourseData.address) - Lenght))
+                                                  CommaPosition + 1, _
+                                                  Len(ssCourseData.address) - CommaPosition))
             Else
                 CourseStreetTextBox.Text = ssCourseData.address
             End If
