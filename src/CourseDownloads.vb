@@ -114,7 +114,7 @@ Public Class CourseDownloads
                 RowCount += 1
                 ' Proper-casing runs before underscores become spaces, so StrConv sees a single
                 ' word: "PINE_VALLEY" shows as "Pine valley".
-                SelnevexGridView.Rows(RowCount).Cells("SelnevexCourseName").Value = Replace(StrConv(BinaryToString(ssCourseList(slotId).course_name, 0, 30), vbProperCase), "_", " ")
+                SelnevexGridView.Rows(RowCount).Cells("SelnevexCourseName").Value = Replace(StrConv(BinaryToString(ssCourseList(slotId).course_name, 0, szCOURSE_NAME), vbProperCase), "_", " ")
                 ' The slot number is kept in a hidden column because sorting reorders rows. Delete
                 ' and upload read the slot from this cell, never from the row index.
                 SelnevexGridView.Rows(RowCount).Cells("CourseSlotID").Value = slotId

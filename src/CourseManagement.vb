@@ -88,9 +88,9 @@ Public Class CourseManagement
         ':otherwise nine holes only
         '
         If StrokeIndexSupport Then
-            courseVersion = 2
+            courseVersion = COURSE_INFO_VERSION_V2
         Else
-            courseVersion = 1
+            courseVersion = COURSE_INFO_VERSION_V1
         End If
 
         ' retrieve the details of the first course on the
@@ -198,7 +198,7 @@ Public Class CourseManagement
                     ':the course flag
                     '
                     CourseListArray.Add(New SystemFunctions.selnevexCourseList _
-                                       (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, 30), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
+                                       (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, szCOURSE_NAME), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
                     CourseFound = True
 
                 Else
@@ -212,7 +212,7 @@ Public Class CourseManagement
                         ':the course flag
                         '
                         CourseListArray.Add(New SystemFunctions.selnevexCourseList _
-                                           (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, 30), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
+                                           (StrConv(BinaryToString(ssCourseList(CourseIndex).course_name, 0, szCOURSE_NAME), VbStrConv.ProperCase), CStr(CourseIndex + 1)))
                         CourseFound = True
                     End If
 
@@ -379,9 +379,9 @@ Public Class CourseManagement
         ':otherwise nine holes only
         '
         If StrokeIndexSupport Then
-            courseVersion = 2
+            courseVersion = COURSE_INFO_VERSION_V2
         Else
-            courseVersion = 1
+            courseVersion = COURSE_INFO_VERSION_V1
         End If
 
         ':calls method to get course with passed slot number from selnevex
