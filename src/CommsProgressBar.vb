@@ -468,7 +468,6 @@ Public Class CommsProgressBar
     Private Function LoadCourseList(ByVal courseListId As String) As Boolean
 
         Dim courseList() As String
-        Dim courseName As String
         Dim lcReturn As Boolean
         Dim lpCounter As Integer
 
@@ -477,9 +476,7 @@ Public Class CommsProgressBar
         If GetCourses(courseListId, courseList) Then
             For lpCounter = 0 To courseList.Length - 1
                 'get the course here
-                courseName = courseList(lpCounter)
-
-                LoadCourse(courseName)
+                LoadCourse(courseList(lpCounter))
 
                 Application.DoEvents()
 
@@ -501,11 +498,9 @@ Public Class CommsProgressBar
     ''' </summary>
     Private Function LoadCourses() As Boolean
         Dim OpenFileDialog1 As New OpenFileDialog
-        Dim filename As String
         Dim textLine As String
         Dim courseLine() As String
         Dim textArray(0) As Char
-        Dim courseName As String
 
         Dim lcReturn As Boolean
 
@@ -514,9 +509,7 @@ Public Class CommsProgressBar
         OpenFileDialog1.RestoreDirectory = True
 
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            filename = OpenFileDialog1.FileName
-
-            Using sr As New System.IO.StreamReader(filename)
+            Using sr As New System.IO.StreamReader(OpenFileDialog1.FileName)
 
                 ' The first line is treated as a header and discarded.
                 textLine = sr.ReadLine()
@@ -531,8 +524,7 @@ Public Class CommsProgressBar
 
                     ' Quote characters are removed from the first comma-separated field. A line
                     ' with no comma yields the whole line as the name.
-                    courseName = courseLine(0).Replace(Chr(34), "")
-                    LoadCourse(courseName)
+                    LoadCourse(courseLine(0).Replace(Chr(34), ""))
 
                     textLine = sr.ReadLine()
                 End While

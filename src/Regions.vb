@@ -2918,7 +2918,6 @@ Module Regions
     Function RestoreCountryRegions() As Boolean
         Dim RegionText As String = ""
         Dim CountryRegionRow() As String
-        Dim VersionNumber As Integer = 0
         Try
             ' A missing file is not an error here: no message is shown and the list is left
             ' unchanged.

@@ -3,8 +3,7 @@ Imports System.Xml
 Public Class RenewDaldevanSubscription
 
     Private Sub btnOrderDaldevanSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOrderDaldevanSubscription.Click
-        Dim ssURL As String = "http://shop.example/store/"
-        OpenBrowser(ssURL)
+        OpenBrowser("http://shop.example/store/")
     End Sub
 
     Private Sub btnValidateSubscription_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnValidateSubscription.Click
@@ -20,12 +19,10 @@ Public Class RenewDaldevanSubscription
             ' server reply.
             xDoc.XmlResolver = Nothing
             xDoc.Load(New System.IO.StringReader(returnStr))
-            Dim validMsg As String
 
             ' The reply must contain this element, because SelectSingleNode returns Nothing when
             ' the path is absent.
-            validMsg = xDoc.SelectSingleNode("/RenewSubscription/QueryResult/Message").InnerText
-            MessageBox.Show(validMsg, "Renew Subscription", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(xDoc.SelectSingleNode("/RenewSubscription/QueryResult/Message").InnerText, "Renew Subscription", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' On a form shown with ShowDialog, setting DialogResult closes it and returns Yes or
             ' No to the caller.
             Me.DialogResult = System.Windows.Forms.DialogResult.Yes

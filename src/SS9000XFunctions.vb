@@ -102,7 +102,6 @@ Module SS9000XFunctions
       Dim reader As XmlTextReader
       Dim region As String = ""
       Dim courseFilter As String = ""
-      Dim checkThisString As String = ""
       UpdateProgressBar(True, "", 0, False, False)
       ' With no course folders on the drive, no filter is sent and the whole list is requested.
       If courses.Length > 0 Then
@@ -168,7 +167,6 @@ Module SS9000XFunctions
    Public Function DownLoadSS9000XCourseData(ByVal remotefile As String, ByVal localsubdir As String, ByVal directory As String, _
            Optional ByVal replaceFile As Boolean = False) As Boolean
       Dim tmpFname As String = ""
-      Dim tPath As String
       Try
          Dim fname As String = ""
          ' remotefile may be a full local path. Otherwise it is a name looked up under
@@ -191,8 +189,6 @@ Module SS9000XFunctions
                If File.Exists(tmpFname) Then
                   File.Delete(tmpFname)
                End If
-               tPath = eCaddieDriveId & "ecaddie\" & directory & e.FileName
-               Dim fe As Boolean = File.Exists(tPath)
                ' Existing file entries are always overwritten. An entry whose path is already a
                ' directory is extracted again only when replaceFile is True.
                If Not System.IO.Directory.Exists(eCaddieDriveId & "ecaddie\" & directory & e.FileName) Then
@@ -240,7 +236,6 @@ Module SS9000XFunctions
    ' from the sub page. The home page only returns courses purchased by the distributor,
    ' whereas the sub page returns all courses available to be downloaded from any distributor.
    Public Function Get9000xSmCourseData(ByVal courseID As String) As Boolean
-      Dim utf8 As UnicodeEncoding = New UnicodeEncoding()
       Dim courseFileString As String = ""
       Dim bytes, convertedBytes As Byte()
       ' If the server call fails, the function returns False without a message.
@@ -383,8 +378,7 @@ Module SS9000XFunctions
       Dim courseIni As New SortedList(Of String, course9000xDetail)
       ' Each buffer holds 256 bytes, indexes 0 to 255.
       Dim id(255), name(255), club(255), country(255), city(255), state(255), updated(255), lonlat(255) As Byte
-      Dim i, idIndex, nameIndex, clubIndex, countryIndex, stateIndex, cityIndex, updatedIndex, lonlatIndex As Integer
-      Dim mm As Integer
+      Dim idIndex, nameIndex, clubIndex, countryIndex, stateIndex, cityIndex, updatedIndex, lonlatIndex As Integer
       courseIni.Clear()
       idIndex = 255
       nameIndex = 255
@@ -394,7 +388,7 @@ Module SS9000XFunctions
       stateIndex = 255
       updatedIndex = 255
       lonlatIndex = 255
-      mm = Golf_Ini_Load_Start(filePath)
+      Golf_Ini_Load_Start(filePath)
       Try
          While Golf_Ini_Load_Next(id, idIndex, name, nameIndex, club, clubIndex, country, countryIndex, _
                state, stateIndex, city, cityIndex, updated, updatedIndex, _
@@ -428,12 +422,9 @@ Module SS9000XFunctions
       city = IntPtr.Zero
       updated = IntPtr.Zero
       lonlat = IntPtr.Zero
-      Dim index, len As Integer
       Dim ret As Boolean
-      index = 0
       courseLine = "ALL_ID_NUM1234567891"
-      len = courseLine.Length
-      ret = Golf_Ini_Save_Start(fileName, index, courseLine, len)
+      ret = Golf_Ini_Save_Start(fileName, 0, courseLine, courseLine.Length)
       ' Save_End is still called when Save_Start fails, before leaving.
       If ret = False Then
          MessageBox.Show("Call to Golf_Ini_Save_Start failed")
