@@ -519,7 +519,7 @@ Public Class CommsProgressBar
                 While Not (textLine Is Nothing)
                     ' Process the line. 
 
-                    textArray(0) = Convert.ToChar(",")
+                    textArray(0) = ","c
                     courseLine = textLine.Split(textArray)
 
                     ' Quote characters are removed from the first comma-separated field. A line

@@ -2928,7 +2928,7 @@ Module Regions
                     ' returns Nothing and the Split call throws, which ends in the catch block
                     ' below.
                     RegionText = reader.ReadLine       ' READ FIRST LINE OF THE REGIONS TABLE
-                    CountryRegionRow = RegionText.Split(Convert.ToChar(","))
+                    CountryRegionRow = RegionText.Split(","c)
                     ' The second comma-separated field of the header is stored as the database
                     ' version. A header with no comma throws IndexOutOfRangeException here before
                     ' any row is read.
@@ -2938,7 +2938,7 @@ Module Regions
                     Do Until RegionText Is Nothing
                         ' This is a plain comma split with no quoting. A field that contains a
                         ' comma moves the later fields along by one position.
-                        CountryRegionRow = RegionText.Split(Convert.ToChar(","))
+                        CountryRegionRow = RegionText.Split(","c)
                         ' The four fields are passed in file order. A line with fewer than four
                         ' fields throws, and the rows added before it are dropped below.
                         If RegionText <> "" Then CountryRegionList.Add(New SystemFunctions.CountryRegions(CountryRegionRow(0), CountryRegionRow(1), CountryRegionRow(2), CountryRegionRow(3)))

@@ -101,7 +101,7 @@ Public Class Update
     Private Sub UpdateDaysTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateDaysTextBox.TextChanged
         ' Zero would postpone only to today, so it is raised to 1. Setting Text raises this event
         ' again, and that second pass sets the label.
-        If UpdateDaysTextBox.Text = CStr(0) Then
+        If UpdateDaysTextBox.Text = "0" Then
             UpdateDaysTextBox.Text = 1
         End If
 

@@ -236,7 +236,7 @@ Public Class UserDetails
         End If
 
         ' A SelectedIndex of -1 means nothing is selected.
-        If Val(UserCountryComboBox.SelectedIndex.ToString) = -1 Then
+        If UserCountryComboBox.SelectedIndex = -1 Then
             UserCountryLabel.ForeColor = Color.Red
             errors = True
 
@@ -244,7 +244,7 @@ Public Class UserDetails
             UserCountryLabel.ForeColor = Color.Black
         End If
 
-        If Val(UserRegionComboBox.SelectedIndex.ToString) = -1 Then
+        If UserRegionComboBox.SelectedIndex = -1 Then
             UserRegionLabel.ForeColor = Color.Red
             errors = True
 
