@@ -3,11 +3,11 @@ Public Class CommsProgressBar
     Private Sub CommsProgressBar_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim licenseKeys As New ArrayList
         Dim j As LicenseKeys
-        Dim languages() As String
-        Dim pb As deviceDetail
-        Dim lcReturn As String
+        Dim firmwareArgs() As String
+        Dim deviceDetails As deviceDetail
+        Dim driverPath As String
         Dim buggyUpgraded As Boolean
-        Dim remoteConnected As Boolean
+        Dim pairingMessageShown As Boolean
 
         ' This stays True for every unit except a remote buggy with model_id 3,2 that has no
         ' licence keys. Only that case blocks course downloads.
@@ -17,9 +17,9 @@ Public Class CommsProgressBar
         CancelCommunications = False
         ' This is the default details record. It is replaced per device type below and passed on
         ' for update and firmware checks.
-        pb = selnevexDetails
+        deviceDetails = selnevexDetails
 
-        remoteConnected = False
+        pairingMessageShown = False
 
         ' These are shared values. They are reset so that a launch with no arguments, or with an
         ' argument lacking the prefix, runs with an empty command.
@@ -49,11 +49,11 @@ Public Class CommsProgressBar
         ' package, optionally runs the Micro driver installer, and checks for updates on an
         ' attached, registered SS9000X.
         If ssCommand = "installusbdriver" Then
-            lcReturn = Application.StartupPath & "\inf\daldevan.inf"
+            driverPath = Application.StartupPath & "\inf\daldevan.inf"
 
             ' SetupCopyOEMInf returns False on failure. ResultOfAPICall adds the reason to the
             ' message, and execution continues either way.
-            If Not (SetupCopyOEMInf(lcReturn, vbNullString, 1, 0, vbNullString, 0, 0, vbNullString)) Then
+            If Not (SetupCopyOEMInf(driverPath, vbNullString, 1, 0, vbNullString, 0, 0, vbNullString)) Then
                 MsgBox("There was a problem preinstalling the USB driver." & vbNewLine & ResultOfAPICall("InstallUsbDriver") & _
                        "Please contact " & Me.ProductName & " support for assistance.", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Install USB Driver")
             End If
@@ -64,8 +64,8 @@ Public Class CommsProgressBar
                                 "You should only click 'Yes' if you have just purchased a daldevan Micro device and this is the first time you have ever run the valvinor installation program.", _
                                 "daldevan Micro USB driver installation", _
                                 MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                lcReturn = Application.StartupPath & "\inf\micro_usb_driver.exe"
-                Process.Start(lcReturn)
+                driverPath = Application.StartupPath & "\inf\micro_usb_driver.exe"
+                Process.Start(driverPath)
             End If
 
 
@@ -73,10 +73,10 @@ Public Class CommsProgressBar
                 If SS9000X Then
                     DeviceName = "daldevan"
                     If GetSS9000XDetails() Then
-                        pb = selnevexDetails
+                        deviceDetails = selnevexDetails
 
                         If IsRegistered() Then
-                            CheckForUpdates(pb)
+                            CheckForUpdates(deviceDetails)
                         End If
                     End If
 
@@ -116,18 +116,18 @@ Public Class CommsProgressBar
                                 DeviceName = "GPS Buggy"
                             End If
                             If GetSelnevexDetails() Then
-                                remoteConnected = False
+                                pairingMessageShown = False
                             Else
                                 MsgBox("You must pair and synchronise the remote and the ITB" & vbNewLine & _
                                         "before you can register the ITB and download courses.", MsgBoxStyle.Exclamation, "Synchronise Remote and ITB")
                                 SS_Connected = False
                                 ' Set so the generic "could not be established" message below is
                                 ' not shown on top of the pairing message.
-                                remoteConnected = True
+                                pairingMessageShown = True
                             End If
                             GetRemotePin()
                             GetBuggyDetails()
-                            pb = RemoteDetails
+                            deviceDetails = RemoteDetails
 
                         Else
                             MsgBox("There was an error retrieving remote details.", MsgBoxStyle.Exclamation, DeviceName)
@@ -146,7 +146,7 @@ Public Class CommsProgressBar
                             MsgBox("There was an error retrieving user details.", MsgBoxStyle.Exclamation, DeviceName)
                             SS_Connected = False
                         End If
-                        pb = selnevexDetails
+                        deviceDetails = selnevexDetails
 
                     Else
                         DeviceName = "daldevan"
@@ -154,7 +154,7 @@ Public Class CommsProgressBar
                             MsgBox("There was an error retrieving user details.", MsgBoxStyle.Exclamation, DeviceName)
                             SS_Connected = False
                         End If
-                        pb = selnevexDetails
+                        deviceDetails = selnevexDetails
 
                     End If
 
@@ -362,20 +362,20 @@ Public Class CommsProgressBar
                         Case "upgrade_firmware"
                             ' cmdID is "<first>,<target>". The first part goes to
                             ' DownLoadFirmware. The target 1, 2 or 3 picks remote, selnevex or
-                            ' buggy details; any other target keeps pb as set above. A cmdID with
-                            ' no comma throws on languages(1), which is reported as an invalid
-                            ' command format.
-                            languages = Split(cmdID, ",")
+                            ' buggy details; any other target keeps deviceDetails as set above. A
+                            ' cmdID with no comma throws on firmwareArgs(1), which is reported as an
+                            ' invalid command format.
+                            firmwareArgs = Split(cmdID, ",")
                             Try
-                                Select Case languages(1)
+                                Select Case firmwareArgs(1)
                                     Case "1"
-                                        pb = RemoteDetails
+                                        deviceDetails = RemoteDetails
                                     Case "2"
-                                        pb = selnevexDetails
+                                        deviceDetails = selnevexDetails
                                     Case "3"
-                                        pb = BuggyDetails
+                                        deviceDetails = BuggyDetails
                                 End Select
-                                DownLoadFirmware(languages(0), "upgrade", pb)
+                                DownLoadFirmware(firmwareArgs(0), "upgrade", deviceDetails)
                             Catch excp As Exception
                                 MessageBox.Show("Invalid command format.", "Manual Upgrade", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             End Try
@@ -428,7 +428,7 @@ Public Class CommsProgressBar
                 End If
 
             Else
-                If Not remoteConnected Then
+                If Not pairingMessageShown Then
 
                     MsgBox("Communication could not be established with your " & DeviceName & "." & vbNewLine & "Please make sure your device is connected to your computer" & vbNewLine & "and is switched on.", MsgBoxStyle.Critical, "Communications Error")
 

@@ -53,7 +53,7 @@ Module SS9000XFunctions
       Dim courses As New List(Of ss9000xCourse)
       Dim courseDirectoryNames As String = ""
       Dim allCourseData As Boolean
-      Dim malformedIni As SortedList(Of String, course9000xDetail)
+      Dim existingIni As SortedList(Of String, course9000xDetail)
       courseDirectories = Directory.GetDirectories(courseDataLocation)
       For Each courseDirectory In courseDirectories
          ' Keeps only the folder name. "E:\data\123" and "E:\data\456" give "123,456," and the
@@ -70,8 +70,8 @@ Module SS9000XFunctions
          ' Load old course.ini file. When [select course] writes out a course detail line, it begins with 
          '   courseId|courseName|clubName|country|state|city|update|lonlat. [Get golf course list] writes out
          '   courseName|clubName|country|state|city|update|courseId|lonlat.
-         malformedIni = GetCourseIni(courseDataLocation + courseIniFile + ".ini")
-         For Each course As KeyValuePair(Of String, course9000xDetail) In malformedIni
+         existingIni = GetCourseIni(courseDataLocation + courseIniFile + ".ini")
+         For Each course As KeyValuePair(Of String, course9000xDetail) In existingIni
             If Not course.Value.courseId.StartsWith("sm") Then
                courses.Add(New ss9000xCourse(course.Value.courseId, course.Value.courseName, course.Value.clubName, course.Value.country, course.Value.state, course.Value.city, course.Value.updateTime, course.Value.lonlat))
             End If
@@ -100,7 +100,7 @@ Module SS9000XFunctions
       ' record's value.
       Dim course As New course9000xDetail
       Dim reader As XmlTextReader
-      Dim region As String = ""
+      Dim countryCode As String = ""
       Dim courseFilter As String = ""
       UpdateProgressBar(True, "", 0, False, False)
       ' With no course folders on the drive, no filter is sent and the whole list is requested.
@@ -127,10 +127,10 @@ Module SS9000XFunctions
                      Case "course_country"
                         ' Country must come before region within a record. The region name is
                         ' looked up using the country code saved here.
-                        region = reader.ReadString
-                        course.country = Regions.GetCountryName(region)
+                        countryCode = reader.ReadString
+                        course.country = Regions.GetCountryName(countryCode)
                      Case "course_region"
-                        course.state = Regions.GetRegionName(region, reader.ReadString)
+                        course.state = Regions.GetRegionName(countryCode, reader.ReadString)
                      Case "course_updated"
                         ' "yyyy-mm-dd" becomes "yyyymmdd".
                         course.updateTime = reader.ReadString.Replace("-", "")
@@ -285,16 +285,16 @@ Module SS9000XFunctions
       ' -1, which throws and returns False.
       Dim rowIndex As Integer = -1
       Dim reader As XmlTextReader
-      Dim course_id As String = ""
+      Dim listScript As String = ""
       Get9000xCourseList = False
       If aerialOverview Then
-         course_id = "get_9000x_course_list.php?"
+         listScript = "get_9000x_course_list.php?"
       Else
-         course_id = "get_9000x_sm_course_list.php?"
+         listScript = "get_9000x_sm_course_list.php?"
       End If
       Try
          ' aerialOverview is sent as the text "True" or "False".
-         If GetMySqlData(course_id, "&country=" & country & "&region=" & region & "&update=" & aerialOverview & "&courseName=" & AddEscapeCodes(courseName), xmlString) Then
+         If GetMySqlData(listScript, "&country=" & country & "&region=" & region & "&update=" & aerialOverview & "&courseName=" & AddEscapeCodes(courseName), xmlString) Then
             reader = New XmlTextReader(New StringReader(xmlString))
             ' Again, use the populated course_file string to populate course list view
             gridView.Rows.Clear()

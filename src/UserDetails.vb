@@ -73,7 +73,7 @@ Public Class UserDetails
     End Sub
 
     Private Sub ActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButton.Click
-        Dim sqlResult, field1 As String, regDate As Integer, submitted As Boolean
+        Dim sqlResult, dateRegistered As String, regDate As Integer, submitted As Boolean
         sqlResult = ""
         If CheckUserFields() Then
             ' The progress bar replaces the hidden dialog while the service and the device are
@@ -140,7 +140,7 @@ Public Class UserDetails
                         ' DateRegistered="yyyy-mm-dd" and takes the 10 characters of the date. If
                         ' the marker is absent, InStr returns 0 and the read starts at position 16
                         ' of the whole reply.
-                        field1 = Mid(sqlResult, InStr(sqlResult, "DateRegistered=") + 16, 10)
+                        dateRegistered = Mid(sqlResult, InStr(sqlResult, "DateRegistered=") + 16, 10)
                         ' Cut to the device's 30, 40 and 16 characters, as on edit.
                         ssUserDetails.owners_name = Mid(UserFirstName.Text & " " & UserLastName.Text, 1, 30)
                         If Len(UserStreet2.Text) > 0 Then
@@ -150,7 +150,7 @@ Public Class UserDetails
                         End If
 
                         ssUserDetails.owners_telephone = Mid(UserTelephone.Text, 1, 16)
-                        DateToSsFormat(field1, regDate)
+                        DateToSsFormat(dateRegistered, regDate)
                         ssUserDetails.reg_date(0) = (regDate >> 8) And &HFF
                         ssUserDetails.reg_date(1) = regDate And &HFF
                         If Not Micro Then
