@@ -53,7 +53,7 @@ Public Class CommsProgressBar
 
             ' SetupCopyOEMInf returns False on failure. ResultOfAPICall adds the reason to the
             ' message, and execution continues either way.
-            If Not (SetupCopyOEMInf(driverPath, vbNullString, 1, 0, vbNullString, 0, 0, vbNullString)) Then
+            If Not (SetupCopyOEMInf(driverPath, vbNullString, SPOST_PATH, 0, vbNullString, 0, 0, vbNullString)) Then
                 MsgBox("There was a problem preinstalling the USB driver." & vbNewLine & ResultOfAPICall("InstallUsbDriver") & _
                        "Please contact " & Me.ProductName & " support for assistance.", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Install USB Driver")
             End If
@@ -548,7 +548,7 @@ Public Class CommsProgressBar
             If m.Msg = WM_DEVICECHANGE Then
                 Try
                     Select Case m.WParam.ToInt32
-                        Case 7 'DBT_DEVNODES_CHANGED
+                        Case DBT_DEVNODES_CHANGED
 
                             If SSDeviceAttached() Then
                                 ' A reconnect is attempted only when no detection is already

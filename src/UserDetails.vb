@@ -92,19 +92,19 @@ Public Class UserDetails
                             ssUserDetails.owners_name = UserFirstName.Text & " " & UserLastName.Text
                             ' The device field holds at most 30 characters, so the combined name
                             ' is cut to fit.
-                            ssUserDetails.owners_name = Mid(ssUserDetails.owners_name, 1, 30)  ' Maximum of 30 chars.
+                            ssUserDetails.owners_name = Mid(ssUserDetails.owners_name, 1, szOWNER_NAME)
                             If Len(UserStreet2.Text) > 0 Then
                                 ' The address is always three parts joined by " | ". A "." holds
                                 ' the second part's place when Street Address 2 is empty.
                                 ssUserDetails.owners_address = UserStreet1.Text & " | " & UserStreet2.Text & " | " & UserCity.Text
-                                ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, 40)  ' Maximum of 40 chars.  
+                                ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, szOWNER_ADDRESS)
                             Else
                                 ssUserDetails.owners_address = UserStreet1.Text & " | . | " & UserCity.Text
-                                ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, 40)  ' Maximum of 40 chars.  
+                                ssUserDetails.owners_address = Mid(ssUserDetails.owners_address, 1, szOWNER_ADDRESS)
                             End If
 
                             ssUserDetails.owners_telephone = UserTelephone.Text
-                            ssUserDetails.owners_telephone = Mid(ssUserDetails.owners_telephone, 1, 16)  ' Maximum of 16 chars.
+                            ssUserDetails.owners_telephone = Mid(ssUserDetails.owners_telephone, 1, szOWNER_TELEPHONE)
                             ' On edit, the date comes from the stored registration details, not
                             ' from the service reply.
                             DateToSsFormat(mRegistrationDetails.registration_date, regDate)
@@ -142,14 +142,14 @@ Public Class UserDetails
                         ' of the whole reply.
                         dateRegistered = Mid(sqlResult, InStr(sqlResult, "DateRegistered=") + 16, 10)
                         ' Cut to the device's 30, 40 and 16 characters, as on edit.
-                        ssUserDetails.owners_name = Mid(UserFirstName.Text & " " & UserLastName.Text, 1, 30)
+                        ssUserDetails.owners_name = Mid(UserFirstName.Text & " " & UserLastName.Text, 1, szOWNER_NAME)
                         If Len(UserStreet2.Text) > 0 Then
-                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | " & UserStreet2.Text & " | " & UserCity.Text, 1, 40)
+                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | " & UserStreet2.Text & " | " & UserCity.Text, 1, szOWNER_ADDRESS)
                         Else
-                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | . | " & UserCity.Text, 1, 40)
+                            ssUserDetails.owners_address = Mid(UserStreet1.Text & " | . | " & UserCity.Text, 1, szOWNER_ADDRESS)
                         End If
 
-                        ssUserDetails.owners_telephone = Mid(UserTelephone.Text, 1, 16)
+                        ssUserDetails.owners_telephone = Mid(UserTelephone.Text, 1, szOWNER_TELEPHONE)
                         DateToSsFormat(dateRegistered, regDate)
                         ssUserDetails.reg_date(0) = (regDate >> 8) And &HFF
                         ssUserDetails.reg_date(1) = regDate And &HFF
