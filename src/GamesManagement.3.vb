@@ -216,7 +216,7 @@ Partial Public Class GamesManagement
 
             ' Par is packed two holes per byte, so holes 1 and 2 share byte 0 and hole n uses byte
             ' (n-1)/2. For example, count 4 (hole 5) gives holeno 2.
-            holeno = CByte((CByte(count + 1) - CByte(1)) >> 1)
+            holeno = (CByte(count + 1) - CByte(1)) >> 1
             ' An even index (holes 1, 3, 5…) takes the high nibble and an odd index takes the low
             ' one. For example, byte &H43 gives par 4 for hole 5 and par 3 for hole 6.
             If Int(count / 2) * 2 = count Then
@@ -224,8 +224,8 @@ Partial Public Class GamesManagement
             Else
                 ParArray(count).Text = CStr(ssGameScore.male_par(holeno) And &HF)
             End If
-            ScoreArray(count).Text = CStr(CInt(ssHoleScore(count).ShotsTaken))
-            PuttsArray(count).Text = CStr(CInt(ssHoleScore(count).Puttstaken))
+            ScoreArray(count).Text = CStr(ssHoleScore(count).ShotsTaken)
+            PuttsArray(count).Text = CStr(ssHoleScore(count).Puttstaken)
             ' ScoreBitmap holds four 2-bit fields: bits 0-1 fairway, bits 2-3 green in regulation,
             ' bits 4-5 up-and-down, bits 6-7 sand save. Only a field value of exactly 1 counts as
             ' a hit; 0, 2 and 3 all show as not hit.
@@ -250,7 +250,7 @@ Partial Public Class GamesManagement
             Else
                 UpDownArray(count).Text = ""
             End If
-            PenArray(count).Text = CStr(CInt(ssHoleScore(count).Penalties))
+            PenArray(count).Text = CStr(ssHoleScore(count).Penalties)
             ' Drive distance is two bytes with byte 0 as the high byte. For example, bytes (1, 44)
             ' give 44 + 1 * 256 = 300.
             DriveArray(count).Text = CStr(ssHoleScore(count).DriveDistance(1) + ssHoleScore(count).DriveDistance(0) * 256)
@@ -258,8 +258,8 @@ Partial Public Class GamesManagement
         tbxHandicap.Text = CStr(ssGameScore.Handicap)
         ' ScoreType and Gender are used directly as item indexes, so each must fall within that
         ' combo box's item count.
-        cbxScoring.SelectedIndex = CInt(ssGameScore.ScoreType)
-        cbxGender.SelectedIndex = CInt(ssGameScore.Gender)
+        cbxScoring.SelectedIndex = ssGameScore.ScoreType
+        cbxGender.SelectedIndex = ssGameScore.Gender
 
     End Sub
 
