@@ -12,7 +12,7 @@ Public Class GamesList
                     ' The row index advances only for filled slots, so it lags countplayed when
                     ' slots are empty.
                     count = count + 1
-                    GameListGridView.Rows(count).Cells("CoursePlayed").Value = BinaryToString(ssGameList(countplayed).course_name, 0, 30)
+                    GameListGridView.Rows(count).Cells("CoursePlayed").Value = BinaryToString(ssGameList(countplayed).course_name, 0, szGAME_COURSE_NAME)
                 End If
             Next countplayed
         Else

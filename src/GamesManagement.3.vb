@@ -113,7 +113,7 @@ Partial Public Class GamesManagement
             sfdDialog.RestoreDirectory = True
             ' The default file name is the course name (30 bytes) plus the game date, taken from
             ' the list entry for the selected slot.
-            filename = BinaryToString(ssGameList(CInt(Val(GameListComboBox.SelectedValue.ToString) - 1)).course_name, 0, 30)
+            filename = BinaryToString(ssGameList(CInt(Val(GameListComboBox.SelectedValue.ToString) - 1)).course_name, 0, szGAME_COURSE_NAME)
             filename &= " " & SsDateToDateFormat(ssGameList(CInt(Val(GameListComboBox.SelectedValue.ToString) - 1)).game_date)
             sfdDialog.FileName = filename
             If sfdDialog.ShowDialog() = DialogResult.OK Then
@@ -284,7 +284,7 @@ Partial Public Class GamesManagement
                 ' non-zero. Slots failing this are left out of the list entirely.
                 If ssGameList(count).game_date(0) <> 0 And ssGameList(count).game_date(1) <> 0 Then
                     strDate = "Played on " & SsDateToDateFormat(ssGameList(count).game_date) & " at "
-                    strDate &= BinaryToString(ssGameList(count).course_name, 0, 30)
+                    strDate &= BinaryToString(ssGameList(count).course_name, 0, szGAME_COURSE_NAME)
                     ' The slot value is 1-based (1 to 10). Callers convert it with CByte for the
                     ' device calls, and SaveGameButton_Click subtracts 1 to index ssGameList.
                     Games.Add(New SystemFunctions.selnevexGameList(strDate, CStr(count + 1)))
