@@ -206,7 +206,7 @@ Partial Public Class GamesManagement
 
     Private Sub DisplayScoreDetails()
         Dim count As Integer
-        Dim holeno As Byte
+        Dim parByteIndex As Byte
 
         For count = 0 To 17
             HoleArray(count).Text = CStr(count + 1)
@@ -215,14 +215,14 @@ Partial Public Class GamesManagement
             End If
 
             ' Par is packed two holes per byte, so holes 1 and 2 share byte 0 and hole n uses byte
-            ' (n-1)/2. For example, count 4 (hole 5) gives holeno 2.
-            holeno = (CByte(count + 1) - CByte(1)) >> 1
+            ' (n-1)/2. For example, count 4 (hole 5) gives parByteIndex 2.
+            parByteIndex = (CByte(count + 1) - CByte(1)) >> 1
             ' An even index (holes 1, 3, 5…) takes the high nibble and an odd index takes the low
             ' one. For example, byte &H43 gives par 4 for hole 5 and par 3 for hole 6.
             If Int(count / 2) * 2 = count Then
-                ParArray(count).Text = CStr((ssGameScore.male_par(holeno) And &HF0) >> 4)
+                ParArray(count).Text = CStr((ssGameScore.male_par(parByteIndex) And &HF0) >> 4)
             Else
-                ParArray(count).Text = CStr(ssGameScore.male_par(holeno) And &HF)
+                ParArray(count).Text = CStr(ssGameScore.male_par(parByteIndex) And &HF)
             End If
             ScoreArray(count).Text = CStr(ssHoleScore(count).ShotsTaken)
             PuttsArray(count).Text = CStr(ssHoleScore(count).Puttstaken)
